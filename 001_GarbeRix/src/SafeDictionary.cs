@@ -1,0 +1,25 @@
+/*
+ * Generic dictionary paired with a private lock object, both created once in the constructor and
+ * held in readonly fields, so each instance keeps the same lock and dictionary for its whole
+ * lifetime.
+ */
+namespace GarbeRix
+{
+    using System;
+    using System.Collections.Generic;
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+
+    [ComVisible(true), Serializable]
+    public class SafeDictionary<TKey, TValue>
+    {
+        private readonly object _Padlock;
+        private readonly Dictionary<TKey, TValue> _Dictionary;
+
+        public SafeDictionary()
+        {
+            this._Padlock = RuntimeHelpers.GetObjectValue(new object());
+            this._Dictionary = new Dictionary<TKey, TValue>();
+        }
+    }
+}

@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits MetroFramework.Forms.MetroForm
+
+    Friend WithEvents HtmlToolTip1 As MetroFramework.Drawing.Html.HtmlToolTip
+    Friend WithEvents Settings As MetroFramework.Controls.MetroTabControl
+    Friend WithEvents Tab_settings As MetroFramework.Controls.MetroTabPage
+    Friend WithEvents MetroLabel1 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents MetroLabel2 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents MetroLabel3 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents WebServerLocalHostOnly As MetroFramework.Controls.MetroToggle
+    Friend WithEvents ProxyListenLocalHostOnly As MetroFramework.Controls.MetroToggle
+    Friend WithEvents WebPort As MetroFramework.Controls.MetroTextBox
+    Friend WithEvents ProxyListenPort As MetroFramework.Controls.MetroTextBox
+    Friend WithEvents MetroLabel4 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents MetroLabel5 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents MetroLabel7 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents RelayHost As MetroFramework.Controls.MetroTextBox
+    Friend WithEvents RelayHostForceSSL As MetroFramework.Controls.MetroToggle
+    Friend WithEvents RelayPort As MetroFramework.Controls.MetroTextBox
+    Friend WithEvents MetroLabel6 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ServiceController1 As System.ServiceProcess.ServiceController
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents MetroTile1 As MetroFramework.Controls.MetroTile
+    Friend WithEvents lictab As MetroFramework.Controls.MetroTabPage
+    Friend WithEvents MetroTile2 As MetroFramework.Controls.MetroTile
+    Friend WithEvents lictext As MetroFramework.Controls.MetroTextBox
+    Friend WithEvents liclabel As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ConfigTab As MetroFramework.Controls.MetroTabPage
+    Friend WithEvents LocalDomains As MetroFramework.Controls.MetroTile
+    Friend WithEvents LocalIPs As MetroFramework.Controls.MetroTile
+    Friend WithEvents Endpoints As MetroFramework.Controls.MetroTile
+    Friend WithEvents MetroTile3 As MetroFramework.Controls.MetroTile
+    Friend WithEvents IPBL As MetroFramework.Controls.MetroTile
+    Friend WithEvents IPWL As MetroFramework.Controls.MetroTile
+    Friend WithEvents DomainBL As MetroFramework.Controls.MetroTile
+    Friend WithEvents DomainWL As MetroFramework.Controls.MetroTile
+    Friend WithEvents AutoBL As MetroFramework.Controls.MetroTile
+    Friend WithEvents tab_server As MetroFramework.Controls.MetroTabPage
+    Friend WithEvents ServerByUser As MetroFramework.Controls.MetroTile
+    Friend WithEvents ServerByDomain As MetroFramework.Controls.MetroTile
+    Friend WithEvents MetroTile4 As MetroFramework.Controls.MetroTile
+    Friend WithEvents Connectors As MetroFramework.Controls.MetroTabPage
+    Friend WithEvents MetroTile5 As MetroFramework.Controls.MetroTile
+    Friend WithEvents pop3label As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ExchangeLabel As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ExchangeToggle As MetroFramework.Controls.MetroToggle
+    Friend WithEvents POP3Toggle As MetroFramework.Controls.MetroToggle
+    Friend WithEvents ExchangeConfig As MetroFramework.Controls.MetroTile
+    Friend WithEvents POP3Config As MetroFramework.Controls.MetroTile
+    Friend WithEvents UDMappings As MetroFramework.Controls.MetroTile
+    Friend WithEvents InitialSettings As MetroFramework.Controls.MetroTabPage
+End Class
