@@ -21,5 +21,30 @@ namespace GarbeRix
             this._Padlock = RuntimeHelpers.GetObjectValue(new object());
             this._Dictionary = new Dictionary<TKey, TValue>();
         }
+
+        /// <summary>
+        /// Stores value under key, replacing any value kept there before.
+        /// </summary>
+        public TValue this[TKey key]
+        {
+            set
+            {
+                lock (this._Padlock)
+                {
+                    this._Dictionary[key] = value;
+                }
+            }
+        }
+
+        /// <summary>
+        /// Gives the value kept under key; false, with the type's default, when there is none.
+        /// </summary>
+        public bool TryGetValue(TKey key, out TValue value)
+        {
+            lock (this._Padlock)
+            {
+                return this._Dictionary.TryGetValue(key, out value);
+            }
+        }
     }
 }

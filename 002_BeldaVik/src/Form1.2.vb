@@ -1,7 +1,6 @@
 Partial Public Class Form1
     Inherits MetroFramework.Forms.MetroForm
 
-    Private WithEvents LK As LicKey
     ''' <summary>
     ''' Unlike the Friend fields above, these Private fields are reachable only from this class, and
     ''' assigning a new object to a WithEvents field unhooks the handlers from the old object and

@@ -17,8 +17,6 @@ Imports MetroFramework.Components
 Partial Public Class Form1
     Inherits MetroFramework.Forms.MetroForm
 
-    Private Property LK As LicKey
-
     Private Sub SMTPCert_TextChanged(sender As Object, e As EventArgs) Handles SMTPCert.TextChanged
         On Error Resume Next
 

@@ -200,7 +200,7 @@ Public Class iniform
                 If Trim(retVal) <> "" Then
                     ' A trailing backslash is added so the file name can be appended. For example,
                     ' "C:\cfg" becomes "C:\cfg\".
-                    If Right(retVal, 1) <> "\" Then retVal = retVal & "\"
+                    If Strings.Right(retVal, 1) <> "\" Then retVal = retVal & "\"
                     Select Case Me.FormAction
                         Case ActionType.ServerByDomain
                             Me._ConfigFile = retVal & "ServerByDomain.ini"
@@ -505,7 +505,7 @@ Public Class iniform
         On Error Resume Next
         Dim hostconfigfile As String = ""
         If Me._hostconfigFolder <> "" And Trim(Me.ItemValue.Text) <> "" Then
-            If Right(Me._hostconfigFolder, 1) <> "\" Then
+            If Strings.Right(Me._hostconfigFolder, 1) <> "\" Then
                 Me._hostconfigFolder = Me._hostconfigFolder & "\"
             End If
             hostconfigfile = Me._hostconfigFolder & Trim(Me.ItemValue.Text) & ".ini"

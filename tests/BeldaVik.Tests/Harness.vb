@@ -1,0 +1,127 @@
+Imports System.IO
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+Imports Microsoft.Win32
+
+' The forms share one X display and SetupGUI keeps its folders for the whole process.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs each test's body on a thread of its own with an empty Selravio registry and an empty
+''' install folder, drives the forms through their message loop, and reads and writes the
+''' registry straight through Microsoft.Win32.
+''' </summary>
+Module Harness
+
+    ''' <summary>
+    ''' This run's INSTALLDIR, from which SetupGUI derives (and then keeps) every folder.
+    ''' </summary>
+    Public ReadOnly InstallDir As String = Path.Combine(Path.GetTempPath(), "beldavik-" & Guid.NewGuid().ToString("N"))
+
+    ''' <summary>
+    ''' What went wrong inside a dialog that WhenOpen handled; thrown once the test body ends.
+    ''' </summary>
+    Private DialogFailure As Exception
+
+    Public Sub OnUiThread(Body As Action)
+        Wipe(Registry.LocalMachine.OpenSubKey("Software", True), "Selravio")
+        Wipe(Registry.CurrentUser.OpenSubKey("Software", True), "Selravio")
+        If Directory.Exists(InstallDir) Then Directory.Delete(InstallDir, True)
+        Directory.CreateDirectory(InstallDir)
+        SetReg("HKLM\Software\Selravio\SMTP\INSTALLDIR", InstallDir)
+        Dim Failure As Exception = Nothing
+        DialogFailure = Nothing
+        Dim Worker As New Thread(Sub()
+                                     Try
+                                         Body()
+                                     Catch ex As Exception
+                                         Failure = ex
+                                     Finally
+                                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                             Open.Dispose()
+                                         Next
+                                     End Try
+                                 End Sub)
+        Worker.SetApartmentState(ApartmentState.STA)
+        Worker.Start()
+        Worker.Join()
+        If DialogFailure IsNot Nothing Then Failure = DialogFailure
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the key Name under Parent with all below it, one key at a time from the bottom up:
+    ''' Mono forgets the values it keeps in memory only for the very keys that are deleted.
+    ''' </summary>
+    Private Sub Wipe(Parent As RegistryKey, Name As String)
+        Using Key As RegistryKey = Parent?.OpenSubKey(Name, True)
+            If Key Is Nothing Then Return
+            For Each Child As String In Key.GetSubKeyNames()
+                Wipe(Key, Child)
+            Next
+        End Using
+        Parent.DeleteSubKey(Name)
+    End Sub
+
+    ''' <summary>
+    ''' Handles window messages until Done holds or Seconds have passed.
+    ''' </summary>
+    Public Sub Pump(Done As Func(Of Boolean), Optional Seconds As Integer = 20)
+        Dim Deadline As Date = Date.Now.AddSeconds(Seconds)
+        Do Until Done() OrElse Date.Now > Deadline
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Public Sub Pump(Milliseconds As Integer)
+        Dim Deadline As Date = Date.Now.AddMilliseconds(Milliseconds)
+        Pump(Function() Date.Now > Deadline)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the main window as the program does and lets both of its start timers run.
+    ''' </summary>
+    Public Function OpenMain() As Form1
+        Dim Main As New Form1()
+        Main.Show()
+        Pump(Function() Not Main.Timer1.Enabled AndAlso Not Main.Timer2.Enabled, 60)
+        Return Main
+    End Function
+
+    ''' <summary>
+    ''' Once a form of type T shows (a modal dialog the next click opens), runs Act on it and closes
+    ''' it.
+    ''' </summary>
+    Public Sub WhenOpen(Of T As Form)(Act As Action(Of T))
+        Dim Poll As New Windows.Forms.Timer() With {.Interval = 50}
+        AddHandler Poll.Tick, Sub()
+                                  Dim Dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(Open) Open.Visible)
+                                  If Dialog Is Nothing Then Return
+                                  Poll.Dispose()
+                                  Try
+                                      Act(Dialog)
+                                  Catch ex As Exception
+                                      DialogFailure = If(DialogFailure, ex)
+                                  End Try
+                                  Dialog.Close()
+                              End Sub
+        Poll.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Path is "HKLM\..." or "HKCU\..." with the value's name last; a missing value reads as "".
+    ''' </summary>
+    Public Function GetReg(Path As String) As String
+        Return CStr(Registry.GetValue(FullKey(Path), Mid(Path, InStrRev(Path, "\") + 1), Nothing)) & ""
+    End Function
+
+    Public Sub SetReg(Path As String, Value As Object)
+        Registry.SetValue(FullKey(Path), Mid(Path, InStrRev(Path, "\") + 1), Value)
+    End Sub
+
+    Private Function FullKey(Path As String) As String
+        Return Left(Path, InStrRev(Path, "\") - 1).Replace("HKLM\", "HKEY_LOCAL_MACHINE\").Replace("HKCU\", "HKEY_CURRENT_USER\")
+    End Function
+
+End Module
