@@ -5,8 +5,8 @@ Imports System.Windows.Forms
 ''' runs again on the next read.
 ''' </summary>
 Module SetupGUI
-    Public LeftListBoxPosition As System.Drawing.Point
-    Public LeftListBoxSize As System.Drawing.Size
+    Public LeftListBoxPosition As New System.Drawing.Point(35, 82)
+    Public LeftListBoxSize As New System.Drawing.Size(276, 432)
     ''' <summary>
     ''' These cached paths start as Nothing, which VB's = "" comparison treats as empty, so the
     ''' first read of each property runs its full lookup.

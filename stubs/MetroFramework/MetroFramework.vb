@@ -94,6 +94,18 @@ Namespace Controls
         Public Property FontSize As MetroTextBoxSize
         Public Property FontWeight As MetroTextBoxWeight
         Public Property UseSelectable As Boolean
+
+        Private RaisedText As String = ""
+
+        ''' <summary>
+        ''' Raises TextChanged only when the text has changed: Mono's TextBox also raises it when the
+        ''' designer sets SelectedText = "" on an empty box.
+        ''' </summary>
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            If Text = RaisedText Then Return
+            RaisedText = Text
+            MyBase.OnTextChanged(e)
+        End Sub
     End Class
 
     Public Class MetroLabel

@@ -1,3 +1,4 @@
+Imports System.Collections.Concurrent
 Imports System.IO
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
@@ -7,7 +8,7 @@ Imports Microsoft.Win32
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs each test's body on a thread of its own with an empty Selravio registry and an empty
+''' Runs each test's body on the one UI thread with an empty Selravio registry and an empty
 ''' install folder, drives the forms through their message loop, and reads and writes the
 ''' registry straight through Microsoft.Win32.
 ''' </summary>
@@ -23,7 +24,28 @@ Module Harness
     ''' </summary>
     Private DialogFailure As Exception
 
+    ''' <summary>
+    ''' The test bodies, run one after another on one thread: Mono's WinForms hands the end of
+    ''' background work (the restart window's) back only to the first thread that made a form.
+    ''' </summary>
+    Private ReadOnly Bodies As New BlockingCollection(Of Action)
+
+    Private ReadOnly UiThread As Thread = StartUiThread()
+
+    Private Function StartUiThread() As Thread
+        Dim Worker As New Thread(Sub()
+                                     For Each Body As Action In Bodies.GetConsumingEnumerable()
+                                         Body()
+                                     Next
+                                 End Sub) With {.IsBackground = True}
+        Worker.SetApartmentState(ApartmentState.STA)
+        Worker.Start()
+        Return Worker
+    End Function
+
     Public Sub OnUiThread(Body As Action)
+        ' The code builds its paths with backslashes, which Mono maps only with MONO_IOMAP=all.
+        Assert.Equal("all", Environment.GetEnvironmentVariable("MONO_IOMAP"))
         Wipe(Registry.LocalMachine.OpenSubKey("Software", True), "Selravio")
         Wipe(Registry.CurrentUser.OpenSubKey("Software", True), "Selravio")
         If Directory.Exists(InstallDir) Then Directory.Delete(InstallDir, True)
@@ -31,20 +53,21 @@ Module Harness
         SetReg("HKLM\Software\Selravio\SMTP\INSTALLDIR", InstallDir)
         Dim Failure As Exception = Nothing
         DialogFailure = Nothing
-        Dim Worker As New Thread(Sub()
-                                     Try
-                                         Body()
-                                     Catch ex As Exception
-                                         Failure = ex
-                                     Finally
-                                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                             Open.Dispose()
-                                         Next
-                                     End Try
-                                 End Sub)
-        Worker.SetApartmentState(ApartmentState.STA)
-        Worker.Start()
-        Worker.Join()
+        Using Done As New ManualResetEventSlim()
+            Bodies.Add(Sub()
+                           Try
+                               Body()
+                           Catch ex As Exception
+                               Failure = ex
+                           Finally
+                               For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   Open.Dispose()
+                               Next
+                               Done.Set()
+                           End Try
+                       End Sub)
+            Done.Wait()
+        End Using
         If DialogFailure IsNot Nothing Then Failure = DialogFailure
         If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
@@ -90,10 +113,10 @@ Module Harness
     End Function
 
     ''' <summary>
-    ''' Once a form of type T shows (a modal dialog the next click opens), runs Act on it and closes
-    ''' it.
+    ''' Once a form of type T shows (a modal dialog the next click opens), runs Act on it and, unless
+    ''' Close is False, closes it.
     ''' </summary>
-    Public Sub WhenOpen(Of T As Form)(Act As Action(Of T))
+    Public Sub WhenOpen(Of T As Form)(Act As Action(Of T), Optional Close As Boolean = True)
         Dim Poll As New Windows.Forms.Timer() With {.Interval = 50}
         AddHandler Poll.Tick, Sub()
                                   Dim Dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(Open) Open.Visible)
@@ -104,7 +127,7 @@ Module Harness
                                   Catch ex As Exception
                                       DialogFailure = If(DialogFailure, ex)
                                   End Try
-                                  Dialog.Close()
+                                  If Close Then Dialog.Close()
                               End Sub
         Poll.Start()
     End Sub

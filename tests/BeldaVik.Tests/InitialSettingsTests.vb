@@ -1,0 +1,50 @@
+Imports System.IO
+Imports MetroFramework.Forms
+
+''' <summary>
+''' J4: the Initial Settings tab of the first start; J5: the Save &amp; Restart window.
+''' </summary>
+Public Class InitialSettingsTests
+
+    <Fact>
+    Public Sub FirstStartShowsAndCreatesTheFoldersAndTheSaveTileStoresThem()
+        OnUiThread(Sub()
+                       Dim Main As Form1 = OpenMain()
+                       Assert.Same(Main.InitialSettings, Main.Settings.SelectedTab)
+                       Dim Boxes = {Main.AttachmentArchive, Main.ExchangeConfigFolder, Main.ExchangeDownloadFolder, Main.HostConfigPath, Main.MailConfigPath, Main.POP3ConfigFolder}
+                       Dim Folders = {"MailArchive", "ExchangeConfig", "ExchangeTemp", "HostConfigFiles", "MailConfigDir", "POPConfig"}.Select(Function(Name) InstallDir & "\" & Name & "\").ToArray()
+                       Assert.Equal(Folders, Boxes.Select(Function(Box) Box.Text))
+                       Assert.All(Folders, Sub(Folder) Assert.True(Directory.Exists(Folder)))
+
+                       Main.AttachmentArchive.Text = InstallDir & "\Archive"
+                       Folders(0) = InstallDir & "\Archive\"
+                       Main.MetroTile11.PerformClick()
+                       Dim Keys = {"SMTP\AttachmentArchive", "SMTP\ExchangeConfigFolder", "SMTP\ExchangeDownloadFolder", "SMTP\HostConfigPath", "SMTP\MailConfigPath", "POP3\POP3ConfigFolder"}
+                       Assert.Equal(Folders, Keys.Select(Function(Key) GetReg("HKLM\Software\Selravio\" & Key)))
+                       Assert.True(Directory.Exists(Folders(0)))
+                       Assert.Equal("1", GetReg("HKLM\Software\Selravio\SMTP\HideInitialTab"))
+
+                       Main.Dispose()
+                       Dim Again As Form1 = OpenMain()
+                       Assert.DoesNotContain(Again.InitialSettings, Again.Settings.TabPages.Cast(Of TabPage))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RestartWindowEndsTheEngineProcessAndClosesItself()
+        OnUiThread(Sub()
+                       Dim Engine As String = Path.Combine(InstallDir, "SelravioWorkflowEngine")
+                       File.Copy("/bin/sleep", Engine)
+                       Dim Running As Process = Process.Start(Engine, "120")
+                       Dim Main As Form1 = OpenMain()
+                       Main.Settings.SelectedTab = Main.Tab_settings
+                       Dim Shown As Boolean = False
+                       WhenOpen(Of MetroTaskWindow)(Sub(Window) Shown = Window.Controls.OfType(Of ServiceRestart).Any(), Close:=False)
+                       Main.MetroTile1.PerformClick()
+                       Assert.True(Shown)
+                       Assert.True(Running.WaitForExit(5000))
+                       Assert.Empty(Application.OpenForms.OfType(Of MetroTaskWindow))
+                   End Sub)
+    End Sub
+
+End Class
