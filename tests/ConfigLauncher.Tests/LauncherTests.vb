@@ -19,7 +19,7 @@ Public Class LauncherTests
         Dim Result As CompilerResults = New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(Options,
             "class P { static void Main() { System.IO.File.WriteAllText(@""" & Marker & """, ""started""); } }")
         Assert.Empty(Result.Errors)
-        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Selravio", False)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Selravio\pdf", False)
     End Sub
 
     Private Sub RunLauncher()
