@@ -8,6 +8,7 @@ Imports Xunit
 ''' here that only leaves a marker file.
 ''' </summary>
 Public Class LauncherTests
+    Implements IDisposable
 
     Private ReadOnly Common As String = Path.Combine(Path.GetTempPath(), "launcher-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Marker As String = Path.Combine(Common, "started.txt")
@@ -20,6 +21,10 @@ Public Class LauncherTests
             "class P { static void Main() { System.IO.File.WriteAllText(@""" & Marker & """, ""started""); } }")
         Assert.Empty(Result.Errors)
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Selravio\pdf", False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Common, True)
     End Sub
 
     Private Sub RunLauncher()
