@@ -132,6 +132,10 @@ Module Harness
         Poll.Start()
     End Sub
 
+    Public Function Items(List As ListBox) As String()
+        Return List.Items.Cast(Of Object).Select(Function(Item) CStr(Item)).ToArray()
+    End Function
+
     ''' <summary>
     ''' Path is "HKLM\..." or "HKCU\..." with the value's name last; a missing value reads as "".
     ''' </summary>

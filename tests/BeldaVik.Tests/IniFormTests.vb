@@ -5,10 +5,6 @@ Imports System.IO
 ''' </summary>
 Public Class IniFormTests
 
-    Private Shared Function Items(Editor As iniform) As String()
-        Return Editor.ListBox1.Items.Cast(Of Object).Select(Function(Item) CStr(Item)).ToArray()
-    End Function
-
     Private Shared Function Lines(FilePath As String) As String()
         Return If(File.Exists(FilePath), File.ReadAllLines(FilePath), New String() {})
     End Function
@@ -37,13 +33,13 @@ Public Class IniFormTests
                                                 Assert.Equal(New Drawing.Rectangle(35, 82, 276, 432), Editor.ListBox1.Bounds)
                                                 Add(Editor, "Example.org", "mx1")
                                                 Assert.Equal({"[Mapping]", "example.org=mx1"}, Lines(IniFile))
-                                                Assert.Equal({"example.org"}, Items(Editor))
+                                                Assert.Equal({"example.org"}, Items(Editor.ListBox1))
                                                 Add(Editor, "example.org", "mx2")
                                                 Assert.Equal({"[Mapping]", "example.org=mx2"}, Lines(IniFile))
                                                 Editor.ListBox1.SelectedIndex = 0
                                                 Editor.removefrom.PerformClick()
                                                 Assert.Equal({"[Mapping]"}, Lines(IniFile))
-                                                Assert.Empty(Items(Editor))
+                                                Assert.Empty(Items(Editor.ListBox1))
                                             End Sub)
                        Main.ServerByDomain.PerformClick()
                        Assert.True(File.Exists(IniFile))
@@ -64,7 +60,7 @@ Public Class IniFormTests
                        Dim Entry As Func(Of String, String, String) = Function(N, V) If(Action = iniform.ActionType.LibraryIDs, V & "=" & N, N & "=" & V)
                        Add(Editor, Name, Value)
                        Assert.Equal({"[" & Section & "]", Entry(Name, Value)}, Lines(IniFile))
-                       Assert.Equal({Listed}, Items(Editor))
+                       Assert.Equal({Listed}, Items(Editor.ListBox1))
                        Dim Edited As String = If(Action = iniform.ActionType.LibraryIDs, "bert@example.org", Name)
                        Add(Editor, Edited, NewValue)
                        Assert.Equal({"[" & Section & "]", Entry(Edited, NewValue)}, Lines(IniFile))

@@ -6,10 +6,6 @@ Imports System.IO
 ''' </summary>
 Public Class ListFormTests
 
-    Private Shared Function Items(Editor As ListForm) As String()
-        Return Editor.ListBox1.Items.Cast(Of Object).Select(Function(Item) CStr(Item)).ToArray()
-    End Function
-
     Private Shared Function Saved(FileName As String) As String()
         Return File.ReadAllLines(SetupGUI.ConfigFolder & FileName)
     End Function
@@ -34,12 +30,12 @@ Public Class ListFormTests
                        WhenOpen(Of ListForm)(Sub(Editor)
                                                  Pump(Function() Editor.ListBox1.Items.Count > 0)
                                                  Assert.Equal(New Drawing.Rectangle(35, 82, 276, 432), Editor.ListBox1.Bounds)
-                                                 Assert.Contains("127.000.000.001", Items(Editor))
+                                                 Assert.Contains("127.000.000.001", Items(Editor.ListBox1))
                                                  Enter(Editor, "10.1.2.3", Editor.add2list)
-                                                 Assert.Contains("010.001.002.003", Items(Editor))
+                                                 Assert.Contains("010.001.002.003", Items(Editor.ListBox1))
                                                  Assert.Contains("010.001.002.003", Saved("LocalIPs.txt"))
                                                  Enter(Editor, "10.1.2.3", Editor.removefrom)
-                                                 Assert.DoesNotContain("010.001.002.003", Items(Editor))
+                                                 Assert.DoesNotContain("010.001.002.003", Items(Editor.ListBox1))
                                                  Assert.DoesNotContain("010.001.002.003", Saved("LocalIPs.txt"))
                                              End Sub)
                        Main.LocalIPs.PerformClick()
@@ -59,12 +55,12 @@ Public Class ListFormTests
         OnUiThread(Sub()
                        Dim Editor As ListForm = OpenEditor(Title, Action)
                        Assert.Equal(Seeded IsNot Nothing, File.Exists(SetupGUI.ConfigFolder & FileName))
-                       If Seeded IsNot Nothing Then Assert.Contains(Seeded, Items(Editor))
+                       If Seeded IsNot Nothing Then Assert.Contains(Seeded, Items(Editor.ListBox1))
                        Enter(Editor, Typed, Editor.add2list)
                        Assert.Contains(Stored, Saved(FileName))
                        Enter(Editor, Typed, Editor.removefrom)
                        Assert.DoesNotContain(Stored, Saved(FileName))
-                       Assert.Equal(Items(Editor), Saved(FileName))
+                       Assert.Equal(Items(Editor.ListBox1), Saved(FileName))
                    End Sub)
     End Sub
 
