@@ -30,6 +30,25 @@ Public Class InitialSettingsTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The dialog opens at the folder in the box; OK keeps that folder with a trailing backslash,
+    ''' Cancel leaves the box as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub FolderTilesTakeTheFolderChosenInTheDialog()
+        OnUiThread(Sub()
+                       Dim Main As Form1 = OpenMain()
+                       Dim Chosen As String = Path.Combine(InstallDir, "Chosen")
+                       Directory.CreateDirectory(Chosen)
+                       For Each Answer As String In {"Cancel", "OK"}
+                           Main.AttachmentArchive.Text = Chosen
+                           WhenOpen(Of Form)(Sub(Picker) Picker.Controls.OfType(Of Button)().First(Function(Tile) Tile.Text = Answer).PerformClick(), Close:=False)
+                           Main.MetroTile7.PerformClick()
+                           Assert.Equal(If(Answer = "OK", Chosen & "\", Chosen), Main.AttachmentArchive.Text)
+                       Next
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub RestartWindowEndsTheEngineProcessAndClosesItself()
         OnUiThread(Sub()
