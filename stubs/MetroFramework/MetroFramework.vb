@@ -115,11 +115,30 @@ Namespace Controls
         Public Property FontWeight As MetroLabelWeight
     End Class
 
+    ' The toggle shows its own state as its text, "On" or "Off", whatever text it is given.
     Public Class MetroToggle
         Inherits CheckBox
 
         Public Property FontSize As MetroLinkSize
         Public Property UseSelectable As Boolean
+
+        Public Sub New()
+            MyBase.Text = "Off"
+        End Sub
+
+        Public Overrides Property Text As String
+            Get
+                Return If(Checked, "On", "Off")
+            End Get
+            Set(value As String)
+                MyBase.Text = If(Checked, "On", "Off")
+            End Set
+        End Property
+
+        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            MyBase.Text = If(Checked, "On", "Off")
+            MyBase.OnCheckedChanged(e)
+        End Sub
     End Class
 
     Public Class MetroTabControl
