@@ -74,6 +74,32 @@ Public Class TabDialogTests
     End Sub
 
     <Fact>
+    Public Sub SmtpTileStoresTheCertificatePickedFromTheList()
+        OnUiThread(Sub()
+                       Dim Other As X509Certificate2 = CertificateCreator.Certificate_BySubject(True, "beldavik-picked.example", PlainHelper.IsElevated, True)
+                       Dim Store As New X509Store(StoreName.My, If(PlainHelper.IsElevated, StoreLocation.LocalMachine, StoreLocation.CurrentUser))
+                       Try
+                           Dim Main As Form1 = OpenMain()
+                           Main.Settings.SelectedTab = Main.ssltab
+                           Assert.NotEqual(Other.Thumbprint, Main.SMTPCert.Text)
+                           WhenOpen(Of Form)(Sub(Picker)
+                                                 Dim List As ListView = Picker.Controls.OfType(Of ListView)().Single()
+                                                 Assert.Contains(List.Items.Cast(Of ListViewItem)(), Function(Row) Row.Text = "CN=localhost")
+                                                 List.Items.Cast(Of ListViewItem)().Single(Function(Row) Row.Text = Other.Subject).Selected = True
+                                                 Picker.AcceptButton.PerformClick()
+                                             End Sub, Close:=False)
+                           Main.ChooseSMTPCert.PerformClick()
+                           Assert.Equal(Other.Thumbprint, Main.SMTPCert.Text)
+                           Assert.Equal(Other.Thumbprint, GetReg("HKLM\SOFTWARE\Selravio\SMTP\SSLCertificate"))
+                       Finally
+                           Store.Open(OpenFlags.ReadWrite)
+                           Store.Remove(Other)
+                           Store.Close()
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CertificateIsMadeOnlyWhenAskedAndFoundAgainWithItsKey()
         Const Subject As String = "beldavik-tests.example"
         Dim Store As New X509Store(StoreName.My, If(PlainHelper.IsElevated, StoreLocation.LocalMachine, StoreLocation.CurrentUser))
@@ -87,6 +113,9 @@ Public Class TabDialogTests
             Assert.Equal("CN=" & Subject, Made.Subject)
             Assert.True(Made.HasPrivateKey)
             Assert.Equal(Made.Thumbprint, CertificateCreator.Certificate_BySubject(True, Subject, PlainHelper.IsElevated, True).Thumbprint)
+            ' Mono's store removes only what it listed when it was opened.
+            Store.Close()
+            Store.Open(OpenFlags.ReadWrite)
             Store.Remove(Made)
         Finally
             Store.Close()
