@@ -122,23 +122,14 @@ Namespace Controls
         Public Property FontSize As MetroLinkSize
         Public Property UseSelectable As Boolean
 
-        Public Sub New()
-            MyBase.Text = "Off"
-        End Sub
-
         Public Overrides Property Text As String
             Get
                 Return If(Checked, "On", "Off")
             End Get
             Set(value As String)
-                MyBase.Text = If(Checked, "On", "Off")
+                ' The designer's text is dropped: the state alone gives the text.
             End Set
         End Property
-
-        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
-            MyBase.Text = If(Checked, "On", "Off")
-            MyBase.OnCheckedChanged(e)
-        End Sub
     End Class
 
     Public Class MetroTabControl
