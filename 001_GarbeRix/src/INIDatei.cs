@@ -37,8 +37,7 @@ namespace GarbeRix
         {
             List<string> keys = new List<string>();
             List<string> lines = ReadLines(this.FileOf(sFile));
-            int header = FindSection(lines, sSection);
-            for (int i = header + 1; header >= 0 && i < lines.Count && !IsSection(lines[i]); i++)
+            foreach (int i in BodyOf(lines, FindSection(lines, sSection)))
             {
                 if (lines[i].Contains("="))
                 {
@@ -85,7 +84,7 @@ namespace GarbeRix
                 // The new key goes after the section's last non-blank line, so a blank line that
                 // separates it from the next section stays where it is.
                 int last = header;
-                for (int i = header + 1; i < lines.Count && !IsSection(lines[i]); i++)
+                foreach (int i in BodyOf(lines, header))
                 {
                     if (lines[i].Trim() != "")
                     {
@@ -153,6 +152,18 @@ namespace GarbeRix
             return text.StartsWith("[") && text.EndsWith("]");
         }
 
+        /// <summary>
+        /// The indices of the lines below the header at index header, up to the next section; none
+        /// when header is -1.
+        /// </summary>
+        private static IEnumerable<int> BodyOf(List<string> lines, int header)
+        {
+            for (int i = header + 1; header >= 0 && i < lines.Count && !IsSection(lines[i]); i++)
+            {
+                yield return i;
+            }
+        }
+
         private static string KeyOf(string line)
         {
             return line.Substring(0, line.IndexOf('=')).Trim();
@@ -179,7 +190,7 @@ namespace GarbeRix
         /// </summary>
         private static int FindKey(List<string> lines, int header, string sKey)
         {
-            for (int i = header + 1; header >= 0 && i < lines.Count && !IsSection(lines[i]); i++)
+            foreach (int i in BodyOf(lines, header))
             {
                 if (lines[i].Contains("=") && string.Equals(KeyOf(lines[i]), sKey, StringComparison.OrdinalIgnoreCase))
                 {
