@@ -80,7 +80,7 @@ Partial Public Class Form1
             ' Only the exact trimmed value "1" hides the tab. Values such as "yes" or "2" fall
             ' through to the Else branch.
             If Trim(HideInitialTab) = "1" Then
-                Settings.TabPages("InitialSettings").Hide()
+                Settings.TabPages.Remove(Settings.TabPages("InitialSettings"))
             Else
                 'Fill this tab out....
 
@@ -176,8 +176,7 @@ Partial Public Class Form1
                     If Not Directory.Exists(Trim(POP3ConfigFolder.Text)) Then Directory.CreateDirectory(Trim(POP3ConfigFolder.Text))
                 End If
 
-                ' Shown again in case an earlier call hid it. Setting index 0 brings the first tab
-                ' page to the front.
+                ' Setting index 0 brings the first tab page to the front.
                 Settings.TabPages("InitialSettings").Show()
                 Settings.SelectedIndex = 0
 

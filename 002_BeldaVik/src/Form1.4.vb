@@ -248,8 +248,9 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Saves "1" or "0" under SMTP\RelayHostForceSSL when the user flips the switch. The four
-    ''' handlers below follow the same pattern, each with its own key.
+    ''' Saves "1" or "0" under SMTP\RelayHostForceSSL when the user flips the switch, and tells the
+    ''' user when the write fails. The four handlers below follow the same pattern, each with its
+    ''' own key.
     ''' </summary>
     Private Sub RelayHostForceSSL_CheckStateChanged(sender As Object, e As EventArgs) Handles RelayHostForceSSL.CheckStateChanged
 
@@ -267,6 +268,7 @@ Partial Public Class Form1
             Else
                 PlainHelper.RegistryRW_STR("HKLM\SOFTWARE\Selravio\SMTP\RelayHostForceSSL", True, True) = "0"
             End If
+            If Err.Number <> 0 Then MessageBox.Show("The setting could not be saved: " & Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         Err.Clear()
@@ -289,6 +291,7 @@ Partial Public Class Form1
             Else
                 PlainHelper.RegistryRW_STR("HKLM\SOFTWARE\Selravio\SMTP\ProxyListenLocalHostOnly", True, True) = "0"
             End If
+            If Err.Number <> 0 Then MessageBox.Show("The setting could not be saved: " & Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         Err.Clear()
@@ -311,6 +314,7 @@ Partial Public Class Form1
             Else
                 PlainHelper.RegistryRW_STR("HKLM\SOFTWARE\Selravio\WebServer\LocalHostOnly", True, True) = "0"
             End If
+            If Err.Number <> 0 Then MessageBox.Show("The setting could not be saved: " & Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         Err.Clear()
@@ -334,6 +338,7 @@ Partial Public Class Form1
             Else
                 PlainHelper.RegistryRW_STR("HKLM\SOFTWARE\Selravio\POP3\enabled", True, True) = "0"
             End If
+            If Err.Number <> 0 Then MessageBox.Show("The setting could not be saved: " & Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         Err.Clear()
@@ -356,6 +361,7 @@ Partial Public Class Form1
             Else
                 PlainHelper.RegistryRW_STR("HKLM\SOFTWARE\Selravio\SMTP\ExchangeEnabled", True, True) = "0"
             End If
+            If Err.Number <> 0 Then MessageBox.Show("The setting could not be saved: " & Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         Err.Clear()

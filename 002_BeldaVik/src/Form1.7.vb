@@ -39,8 +39,8 @@ Partial Public Class Form1
     Private ReadOnly Property GetCertificate_UI As X509Certificate2
         Get
             ' If the user cancels or selects nothing, indexing the empty result raises an error
-            ' that Resume Next skips, so Found_cert stays Nothing and the localhost fallback below
-            ' runs.
+            ' that Resume Next skips, so Found_cert stays Nothing and the caller keeps its value;
+            ' the localhost fallback below runs only when the store held no certificate to pick.
             On Error Resume Next
 
             Dim store As X509Store = Nothing
@@ -61,7 +61,7 @@ Partial Public Class Form1
             store.Open(OpenFlags.ReadOnly)
             Found_cert = X509Certificate2UI.SelectFromCollection(store.Certificates, "Select SSL Certificate", "Select a certificate from the following list to be used as SSL certificate", X509SelectionFlag.SingleSelection)(0)
 
-            If Found_cert Is Nothing Then
+            If Found_cert Is Nothing And store.Certificates.Count = 0 Then
                 ' Fallback asks CertificateCreator for a certificate with the subject localhost.
                 Found_cert = CertificateCreator.Certificate_BySubject(True, "localhost", IsElevated, True)
             End If

@@ -537,7 +537,7 @@ Public Class ListForm
                     ' Duplicates are not added; the text then stays in the box and the existing
                     ' entry is selected below.
                     If Not ListBox1.Items.Contains(LCase(Trim(databox.Text))) Then
-                        ArrayAddElement(_items, databox.Text)
+                        ArrayAddElement(_items, LCase(databox.Text))
                         ListBox1.DataSource = _items
                         databox.Text = ""
                     End If
@@ -619,8 +619,8 @@ Public Class ListForm
                             tmpArray(tmpCounter) = tmpVariant
                             tmpCounter = tmpCounter + 1
                         End If
-                        Select Case CurrentVariant
-                            Case Is > tmpArray.Length
+                        Select Case tmpCounter
+                            Case Is >= tmpArray.Length
                                 Exit For
                         End Select
                     Next

@@ -21,7 +21,8 @@ Module PlainHelper
     ''' part, for example "HKLM\SOFTWARE\Selravio\SMTP\RelayHost". DefaultHive True uses the hive the
     ''' path names; False uses the same key under HKEY_CURRENT_USER. Reading gives the value as text,
     ''' or "" when the key or value is missing; writing creates the key as needed, and with AsNumber
-    ''' True a whole number is stored as a number (REG_DWORD), anything else as text.
+    ''' True a whole number is stored as a number (REG_DWORD), anything else as text. A write that
+    ''' fails, such as one without rights to the hive, raises its error to the caller.
     ''' </summary>
     Public Property RegistryRW_STR(Path As String, DefaultHive As Boolean, AsNumber As Boolean) As String
         Get
@@ -33,17 +34,15 @@ Module PlainHelper
             Err.Clear()
         End Get
         Set(value As String)
-            On Error Resume Next
             Dim Number As Integer = 0
             Dim Name As String = Mid(Path, InStrRev(Path, "\") + 1)
-            Dim Key As RegistryKey = OpenKey(Left(Path, InStrRev(Path, "\") - 1), DefaultHive, True)
-            If AsNumber And Integer.TryParse(value, Number) Then
-                Key.SetValue(Name, Number, RegistryValueKind.DWord)
-            Else
-                Key.SetValue(Name, value, RegistryValueKind.String)
-            End If
-            Key.Close()
-            Err.Clear()
+            Using Key As RegistryKey = OpenKey(Left(Path, InStrRev(Path, "\") - 1), DefaultHive, True)
+                If AsNumber And Integer.TryParse(value, Number) Then
+                    Key.SetValue(Name, Number, RegistryValueKind.DWord)
+                Else
+                    Key.SetValue(Name, value, RegistryValueKind.String)
+                End If
+            End Using
         End Set
     End Property
 

@@ -280,11 +280,11 @@ Public Class PortForm
             End If
             X509.Open(OpenFlags.ReadOnly)
             ' If the picker is cancelled, the returned collection is empty and taking item 0
-            ' fails. That error is skipped, so x509sel stays Nothing.
+            ' fails. That error is skipped, so x509sel stays Nothing and the caller keeps its value.
             x509sel = X509Certificate2UI.SelectFromCollection(X509.Certificates, "Select SSL Certificate", "Select a certificate from the following list to be used as SSL certificate", X509SelectionFlag.SingleSelection)(0)
-            ' With no selection, the localhost certificate from CertificateCreator is used
-            ' instead.
-            If x509sel Is Nothing Then
+            ' Only when the store held no certificate to pick is the localhost certificate from
+            ' CertificateCreator used instead.
+            If x509sel Is Nothing And X509.Certificates.Count = 0 Then
                 x509sel = CertificateCreator.Certificate_BySubject(True, "localhost", PlainHelper.IsElevated, True)
             End If
             GetCertificate_UI = x509sel

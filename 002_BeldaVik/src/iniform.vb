@@ -531,8 +531,8 @@ Public Class iniform
     ''' <summary>
     ''' This sets which buttons are enabled, based on the name box. In ServerByUser mode a name
     ''' without "@" disables both add and remove, and add also needs a non-empty value. A blank name
-    ''' disables all three tiles. ItemValue_TextChanged also sets these flags, so whichever box
-    ''' changed last decides.
+    ''' disables all three tiles. ItemValue_TextChanged also sets these flags, keeping the at-sign
+    ''' rule for add, so otherwise whichever box changed last decides.
     ''' </summary>
     Private Sub ItemName_TextChanged(sender As Object, e As EventArgs) Handles ItemName.TextChanged
         ' Ergebnis ermitteln
@@ -585,11 +585,12 @@ Public Class iniform
                 Me.ItemValue.Text = Replace(Me.ItemValue.Text, ",", "")
             End If
         End If
-        ' A non-empty value enables all three tiles whatever the name holds. An empty value
-        ' disables EditServer and add but leaves remove as it was.
+        ' A non-empty value enables all three tiles, add only when the name passes the same
+        ' ServerByUser at-sign rule as ItemName_TextChanged. An empty value disables EditServer
+        ' and add but leaves remove as it was.
         If Trim(Me.ItemValue.Text) <> "" Then
             Me.EditServer.Enabled = True
-            Me.add2list.Enabled = True
+            Me.add2list.Enabled = Not (Me.FormAction = ActionType.ServerByUser And InStr(ItemName.Text, "@") < 1)
             Me.removefrom.Enabled = True
         Else
             Me.EditServer.Enabled = False

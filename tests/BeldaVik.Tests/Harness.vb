@@ -113,13 +113,13 @@ Module Harness
     End Function
 
     ''' <summary>
-    ''' Once a modal form of type T shows (the dialog the next click opens), runs Act on it and, unless
-    ''' Close is False, closes it.
+    ''' Once a modal form of type T shows (the newest, which the next click opens), runs Act on it
+    ''' and, unless Close is False, closes it.
     ''' </summary>
     Public Sub WhenOpen(Of T As Form)(Act As Action(Of T), Optional Close As Boolean = True)
         Dim Poll As New Windows.Forms.Timer() With {.Interval = 50}
         AddHandler Poll.Tick, Sub()
-                                  Dim Dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(Open) Open.Visible AndAlso Open.Modal)
+                                  Dim Dialog As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(Open) Open.Visible AndAlso Open.Modal)
                                   If Dialog Is Nothing Then Return
                                   Poll.Dispose()
                                   Try

@@ -81,6 +81,9 @@ Public Class IniFormTests
                        ByUser.ItemValue.Text = "mx1"
                        ByUser.ItemName.Text = "anna"
                        ByUser.add2list.PerformClick()
+                       ByUser.ItemName.Text = "bert"
+                       ByUser.ItemValue.Text = "mx2"
+                       ByUser.add2list.PerformClick()
                        Assert.Empty(Lines(SetupGUI.ConfigFolder & "ServerByUser.ini"))
                    End Sub)
     End Sub

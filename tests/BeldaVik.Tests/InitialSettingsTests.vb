@@ -27,6 +27,13 @@ Public Class InitialSettingsTests
                        Main.Dispose()
                        Dim Again As Form1 = OpenMain()
                        Assert.DoesNotContain(Again.InitialSettings, Again.Settings.TabPages.Cast(Of TabPage))
+
+                       ' The flag may stand in the per-user hive alone.
+                       Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Selravio\SMTP", True).DeleteValue("HideInitialTab")
+                       SetReg("HKCU\Software\Selravio\SMTP\HideInitialTab", 1)
+                       Again.Dispose()
+                       Dim Flagged As Form1 = OpenMain()
+                       Assert.DoesNotContain(Flagged.InitialSettings, Flagged.Settings.TabPages.Cast(Of TabPage))
                    End Sub)
     End Sub
 

@@ -65,6 +65,22 @@ Public Class ListFormTests
     End Sub
 
     <Fact>
+    Public Sub DomainsMatchInAnyCaseAndRemovingTakesEveryCopy()
+        OnUiThread(Sub()
+                       Directory.CreateDirectory(SetupGUI.ConfigFolder)
+                       File.WriteAllText(SetupGUI.ConfigFolder & "LocalDomains.txt", Join({"dup.example", "dup.example", "other.example"}, vbCrLf))
+                       Dim Editor As ListForm = OpenEditor("Local Domains", ListForm.ActionType.LocalDomains)
+                       Enter(Editor, "dup.example", Editor.removefrom)
+                       Assert.Equal({"other.example"}, Items(Editor.ListBox1))
+                       Enter(Editor, "Example.org", Editor.add2list)
+                       Enter(Editor, "EXAMPLE.org", Editor.add2list)
+                       Assert.Equal({"example.org", "other.example"}, Saved("LocalDomains.txt"))
+                       Enter(Editor, "Example.ORG", Editor.removefrom)
+                       Assert.Equal({"other.example"}, Saved("LocalDomains.txt"))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub IPListsPadRefuseBadAddressesAndKeepNoDuplicates()
         OnUiThread(Sub()
                        Dim Editor As ListForm = OpenEditor("IP Blacklist", ListForm.ActionType.IPBlacklist)

@@ -91,6 +91,9 @@ Public Class TabDialogTests
                            Main.ChooseSMTPCert.PerformClick()
                            Assert.Equal(Other.Thumbprint, Main.SMTPCert.Text)
                            Assert.Equal(Other.Thumbprint, GetReg("HKLM\SOFTWARE\Selravio\SMTP\SSLCertificate"))
+                           WhenOpen(Of Form)(Sub(Picker) Picker.CancelButton.PerformClick(), Close:=False)
+                           Main.ChooseSMTPCert.PerformClick()
+                           Assert.Equal(Other.Thumbprint, Main.SMTPCert.Text)
                        Finally
                            Store.Open(OpenFlags.ReadWrite)
                            Store.Remove(Other)
@@ -152,6 +155,9 @@ Public Class TabDialogTests
                                                  Ports.PortList.SelectedItem = "mail"
                                                  Assert.Equal({"mail", "995", "110", "localhost", "ABC123"}, {Ports.SSLName.Text, Ports.SSLListen.Text, Ports.SSLPlain.Text, Ports.SSLForward.Text, Ports.sslcert.Text})
                                                  Assert.True(Ports.EnablePort.Checked And Ports.ssllocal.Checked)
+                                                 WhenOpen(Of Form)(Sub(Picker) Picker.CancelButton.PerformClick(), Close:=False)
+                                                 Ports.sslchoose.PerformClick()
+                                                 Assert.Equal("ABC123", Ports.sslcert.Text)
                                                  Ports.MetroTile2.PerformClick()
                                                  Assert.Equal({"imap"}, Ports.PortList.Items.Cast(Of String))
                                                  Assert.Equal({"imap"}, Registry.LocalMachine.OpenSubKey("Software\Selravio\SSLProxy").GetSubKeyNames())
