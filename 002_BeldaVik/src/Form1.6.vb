@@ -45,7 +45,10 @@ Partial Public Class Form1
             ServiceWindow.Text = "Selravio Workflow Engine"
             ServiceWindow.MaximizeBox = False
             ServiceWindow.MinimizeBox = False
+            ' Kept here: closing the window may drop the field before ShowDialog returns.
+            Dim Window As Form = ServiceWindow
             ServiceWindow.ShowDialog()
+            Window.Dispose()
         End If
         Err.Clear()
     End Sub
@@ -291,11 +294,13 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Writes the same per-user tab value as Settings_MouseClick, here on TabIndexChanged, and is
-    ''' also skipped while the form is starting.
+    ''' Writes the same per-user tab value as Settings_MouseClick, here whenever the selected tab
+    ''' changes (by keyboard too), and is also skipped while the form is starting, which a blank
+    ''' title marks as in the switch handlers.
     ''' </summary>
-    Private Sub Settings_TabIndexChanged(sender As Object, e As EventArgs) Handles Settings.TabIndexChanged
+    Private Sub Settings_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Settings.SelectedIndexChanged
         On Error Resume Next
+        If Trim(Me.Text) = "" Then _FormStarting = True
         If _FormStarting = False Then
             If Trim(RegistryRW_STR("HKCU\Software\Selravio\LastMailAndArchiveTab", True, True)) <> CStr(Settings.SelectedIndex) Then
                 RegistryRW_STR("HKCU\Software\Selravio\LastMailAndArchiveTab", True, True) = CStr(Settings.SelectedIndex)

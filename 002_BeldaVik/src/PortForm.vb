@@ -69,7 +69,7 @@ Public Class PortForm
         SSLListen.Top = MetroLabel1.Top + (MetroLabel1.Height - SSLListen.Height) / 2
         SSLPlain.Top = MetroLabel2.Top + (MetroLabel2.Height - SSLPlain.Height) / 2
         SSLForward.Top = MetroLabel4.Top + (MetroLabel4.Height - SSLForward.Height) / 2
-        sslcert.Top = MetroLabel5.Top + (MetroLabel5.Height - SSLForward.Height) / 2
+        sslcert.Top = MetroLabel5.Top + (MetroLabel5.Height - sslcert.Height) / 2
         ssllocal.Top = MetroLabel7.Top + (MetroLabel7.Height - ssllocal.Height) / 2
         EnablePort.Top = MetroLabel6.Top + (MetroLabel6.Height - EnablePort.Height) / 2
         Err.Clear()

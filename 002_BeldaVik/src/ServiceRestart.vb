@@ -261,11 +261,11 @@ Public Class ServiceRestart
             Err.Clear()
             ServiceController1.Refresh()
 
-            ' Start is tried only from Stopped or Paused, so a service still stopping when the
-            ' stop wait ended is not started here. The following loop then waits up to 10,000 ms
-            ' for Running.
+            ' Start is tried only from Stopped, and Continue from Paused, so a service still
+            ' stopping when the stop wait ended is not started here. The following loop then waits
+            ' up to 10,000 ms for Running.
             If ServiceController1.Status = ServiceProcess.ServiceControllerStatus.Stopped Or ServiceController1.Status = ServiceProcess.ServiceControllerStatus.Paused Then
-                ServiceController1.Start()
+                If ServiceController1.Status = ServiceProcess.ServiceControllerStatus.Paused Then ServiceController1.Continue() Else ServiceController1.Start()
                 z = 0
                 Do While z < 10000
                     Err.Clear()

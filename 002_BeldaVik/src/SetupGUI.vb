@@ -51,6 +51,7 @@ Module SetupGUI
                 Dim Inputbox As New InputB(Title)
                 Inputbox.TopMost = True
                 Inputbox.ShowDialog()
+                Inputbox.Dispose()
                 MyInputBoxLock = False
             End If
             Return _InputBoxResult
