@@ -255,10 +255,10 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
+    Private Sub LicenseTimer_Tick(sender As Object, e As EventArgs) Handles LicenseTimer.Tick
         On Error Resume Next
 
-        Timer2.Enabled = False
+        LicenseTimer.Enabled = False
 
         ' Reading Licenses fills the cache and the label text, and DoEvents lets the label repaint
         ' at once.

@@ -19,17 +19,17 @@ Partial Class Form1
     Friend WithEvents RelayPort As MetroFramework.Controls.MetroTextBox
     Friend WithEvents MetroLabel6 As MetroFramework.Controls.MetroLabel
     Friend WithEvents ServiceController1 As System.ServiceProcess.ServiceController
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents MetroTile1 As MetroFramework.Controls.MetroTile
+    Friend WithEvents StartupTimer As System.Windows.Forms.Timer
+    Friend WithEvents SettingsSaveRestart As MetroFramework.Controls.MetroTile
     Friend WithEvents lictab As MetroFramework.Controls.MetroTabPage
-    Friend WithEvents MetroTile2 As MetroFramework.Controls.MetroTile
+    Friend WithEvents LicenseSaveRestart As MetroFramework.Controls.MetroTile
     Friend WithEvents lictext As MetroFramework.Controls.MetroTextBox
     Friend WithEvents liclabel As MetroFramework.Controls.MetroLabel
     Friend WithEvents ConfigTab As MetroFramework.Controls.MetroTabPage
     Friend WithEvents LocalDomains As MetroFramework.Controls.MetroTile
     Friend WithEvents LocalIPs As MetroFramework.Controls.MetroTile
     Friend WithEvents Endpoints As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile3 As MetroFramework.Controls.MetroTile
+    Friend WithEvents ConfigSaveRestart As MetroFramework.Controls.MetroTile
     Friend WithEvents IPBL As MetroFramework.Controls.MetroTile
     Friend WithEvents IPWL As MetroFramework.Controls.MetroTile
     Friend WithEvents DomainBL As MetroFramework.Controls.MetroTile
@@ -38,9 +38,9 @@ Partial Class Form1
     Friend WithEvents tab_server As MetroFramework.Controls.MetroTabPage
     Friend WithEvents ServerByUser As MetroFramework.Controls.MetroTile
     Friend WithEvents ServerByDomain As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile4 As MetroFramework.Controls.MetroTile
+    Friend WithEvents ServerSaveRestart As MetroFramework.Controls.MetroTile
     Friend WithEvents Connectors As MetroFramework.Controls.MetroTabPage
-    Friend WithEvents MetroTile5 As MetroFramework.Controls.MetroTile
+    Friend WithEvents ConnectorsSaveRestart As MetroFramework.Controls.MetroTile
     Friend WithEvents pop3label As MetroFramework.Controls.MetroLabel
     Friend WithEvents ExchangeLabel As MetroFramework.Controls.MetroLabel
     Friend WithEvents ExchangeToggle As MetroFramework.Controls.MetroToggle

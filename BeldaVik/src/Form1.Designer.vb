@@ -16,12 +16,12 @@ Partial Class Form1
         Me.POP3ConfigFolder = New MetroFramework.Controls.MetroTextBox()
         Me.ExchangeConfigFolder = New MetroFramework.Controls.MetroTextBox()
         Me.ExchangeDownloadFolder = New MetroFramework.Controls.MetroTextBox()
-        Me.HtmlLabel2 = New MetroFramework.Drawing.Html.HtmlLabel()
-        Me.HtmlLabel1 = New MetroFramework.Drawing.Html.HtmlLabel()
-        Me.HtmlLabel3 = New MetroFramework.Drawing.Html.HtmlLabel()
-        Me.HtmlLabel4 = New MetroFramework.Drawing.Html.HtmlLabel()
-        Me.HtmlLabel5 = New MetroFramework.Drawing.Html.HtmlLabel()
-        Me.HtmlLabel6 = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.SettingsWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.InitialWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.ConfigWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.ServerWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.ConnectorsWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
+        Me.LicenseWebLink = New MetroFramework.Drawing.Html.HtmlLabel()
         Me.MetroLabel5 = New MetroFramework.Controls.MetroLabel()
         Me.Endpoints = New MetroFramework.Controls.MetroTile()
         Me.MetroLabel18 = New MetroFramework.Controls.MetroLabel()
@@ -30,13 +30,13 @@ Partial Class Form1
         Me.SSLCertificate = New MetroFramework.Controls.MetroTextBox()
         Me.Settings = New MetroFramework.Controls.MetroTabControl()
         Me.InitialSettings = New MetroFramework.Controls.MetroTabPage()
-        Me.MetroTile11 = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile10 = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile9 = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile7 = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile6 = New MetroFramework.Controls.MetroTile()
+        Me.InitialSaveRestart = New MetroFramework.Controls.MetroTile()
+        Me.ChooseExchangeDownloadFolder = New MetroFramework.Controls.MetroTile()
+        Me.ChooseExchangeConfigFolder = New MetroFramework.Controls.MetroTile()
+        Me.ChooseAttachmentArchive = New MetroFramework.Controls.MetroTile()
+        Me.ChooseHostConfigPath = New MetroFramework.Controls.MetroTile()
         Me.folderpicker = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile8 = New MetroFramework.Controls.MetroTile()
+        Me.ChoosePOP3ConfigFolder = New MetroFramework.Controls.MetroTile()
         Me.MetroLabel13 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel12 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel11 = New MetroFramework.Controls.MetroLabel()
@@ -46,7 +46,7 @@ Partial Class Form1
         Me.MetroLabel8 = New MetroFramework.Controls.MetroLabel()
         Me.Tab_settings = New MetroFramework.Controls.MetroTabPage()
         Me.MetroLabel7 = New MetroFramework.Controls.MetroLabel()
-        Me.MetroTile1 = New MetroFramework.Controls.MetroTile()
+        Me.SettingsSaveRestart = New MetroFramework.Controls.MetroTile()
         Me.MetroLabel6 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel1 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel4 = New MetroFramework.Controls.MetroLabel()
@@ -66,10 +66,10 @@ Partial Class Form1
         Me.DomainWL = New MetroFramework.Controls.MetroTile()
         Me.LocalIPs = New MetroFramework.Controls.MetroTile()
         Me.AutoBL = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile3 = New MetroFramework.Controls.MetroTile()
+        Me.ConfigSaveRestart = New MetroFramework.Controls.MetroTile()
         Me.tab_server = New MetroFramework.Controls.MetroTabPage()
-        Me.LibrayIDs = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile4 = New MetroFramework.Controls.MetroTile()
+        Me.LibraryIDs = New MetroFramework.Controls.MetroTile()
+        Me.ServerSaveRestart = New MetroFramework.Controls.MetroTile()
         Me.ServerByUser = New MetroFramework.Controls.MetroTile()
         Me.UDMappings = New MetroFramework.Controls.MetroTile()
         Me.ServerByDomain = New MetroFramework.Controls.MetroTile()
@@ -77,7 +77,7 @@ Partial Class Form1
         Me.ExchangeConfig = New MetroFramework.Controls.MetroTile()
         Me.POP3Config = New MetroFramework.Controls.MetroTile()
         Me.pop3label = New MetroFramework.Controls.MetroLabel()
-        Me.MetroTile5 = New MetroFramework.Controls.MetroTile()
+        Me.ConnectorsSaveRestart = New MetroFramework.Controls.MetroTile()
         Me.ExchangeLabel = New MetroFramework.Controls.MetroLabel()
         Me.ExchangeToggle = New MetroFramework.Controls.MetroToggle()
         Me.POP3Toggle = New MetroFramework.Controls.MetroToggle()
@@ -97,11 +97,11 @@ Partial Class Form1
         Me.LicenseLabel = New MetroFramework.Controls.MetroLabel()
         Me.lictext = New MetroFramework.Controls.MetroTextBox()
         Me.liclabel = New MetroFramework.Controls.MetroLabel()
-        Me.MetroTile2 = New MetroFramework.Controls.MetroTile()
+        Me.LicenseSaveRestart = New MetroFramework.Controls.MetroTile()
         Me.ServiceController1 = New System.ServiceProcess.ServiceController()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.StartupTimer = New System.Windows.Forms.Timer(Me.components)
         Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog()
-        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.LicenseTimer = New System.Windows.Forms.Timer(Me.components)
         Me.Settings.SuspendLayout()
         Me.InitialSettings.SuspendLayout()
         Me.Tab_settings.SuspendLayout()
@@ -237,96 +237,96 @@ Partial Class Form1
         vbCrLf)
         Me.ExchangeDownloadFolder.UseSelectable = True
         '
-        'HtmlLabel2
+        'SettingsWebLink
         '
-        Me.HtmlLabel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel2.AutoScroll = True
-        Me.HtmlLabel2.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel2.AutoSize = False
-        Me.HtmlLabel2.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel2.Location = New System.Drawing.Point(17, 331)
-        Me.HtmlLabel2.Name = "HtmlLabel2"
-        Me.HtmlLabel2.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel2.TabIndex = 15
-        Me.HtmlLabel2.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel2, "Click here for Web Interface")
+        Me.SettingsWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.SettingsWebLink.AutoScroll = True
+        Me.SettingsWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.SettingsWebLink.AutoSize = False
+        Me.SettingsWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.SettingsWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SettingsWebLink.Location = New System.Drawing.Point(17, 331)
+        Me.SettingsWebLink.Name = "SettingsWebLink"
+        Me.SettingsWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.SettingsWebLink.TabIndex = 15
+        Me.SettingsWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.SettingsWebLink, "Click here for Web Interface")
         '
-        'HtmlLabel1
+        'InitialWebLink
         '
-        Me.HtmlLabel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel1.AutoScroll = True
-        Me.HtmlLabel1.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel1.AutoSize = False
-        Me.HtmlLabel1.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.HtmlLabel1.Location = New System.Drawing.Point(17, 331)
-        Me.HtmlLabel1.Name = "HtmlLabel1"
-        Me.HtmlLabel1.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel1.TabIndex = 16
-        Me.HtmlLabel1.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel1, "Click here for Web Interface")
+        Me.InitialWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.InitialWebLink.AutoScroll = True
+        Me.InitialWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.InitialWebLink.AutoSize = False
+        Me.InitialWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.InitialWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.InitialWebLink.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.InitialWebLink.Location = New System.Drawing.Point(17, 331)
+        Me.InitialWebLink.Name = "InitialWebLink"
+        Me.InitialWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.InitialWebLink.TabIndex = 16
+        Me.InitialWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.InitialWebLink, "Click here for Web Interface")
         '
-        'HtmlLabel3
+        'ConfigWebLink
         '
-        Me.HtmlLabel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel3.AutoScroll = True
-        Me.HtmlLabel3.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel3.AutoSize = False
-        Me.HtmlLabel3.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel3.Location = New System.Drawing.Point(15, 331)
-        Me.HtmlLabel3.Name = "HtmlLabel3"
-        Me.HtmlLabel3.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel3.TabIndex = 16
-        Me.HtmlLabel3.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel3, "Click here for Web Interface")
+        Me.ConfigWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.ConfigWebLink.AutoScroll = True
+        Me.ConfigWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.ConfigWebLink.AutoSize = False
+        Me.ConfigWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.ConfigWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ConfigWebLink.Location = New System.Drawing.Point(15, 331)
+        Me.ConfigWebLink.Name = "ConfigWebLink"
+        Me.ConfigWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.ConfigWebLink.TabIndex = 16
+        Me.ConfigWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.ConfigWebLink, "Click here for Web Interface")
         '
-        'HtmlLabel4
+        'ServerWebLink
         '
-        Me.HtmlLabel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel4.AutoScroll = True
-        Me.HtmlLabel4.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel4.AutoSize = False
-        Me.HtmlLabel4.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel4.Location = New System.Drawing.Point(15, 331)
-        Me.HtmlLabel4.Name = "HtmlLabel4"
-        Me.HtmlLabel4.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel4.TabIndex = 16
-        Me.HtmlLabel4.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel4, "Click here for Web Interface")
+        Me.ServerWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.ServerWebLink.AutoScroll = True
+        Me.ServerWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.ServerWebLink.AutoSize = False
+        Me.ServerWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.ServerWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ServerWebLink.Location = New System.Drawing.Point(15, 331)
+        Me.ServerWebLink.Name = "ServerWebLink"
+        Me.ServerWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.ServerWebLink.TabIndex = 16
+        Me.ServerWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.ServerWebLink, "Click here for Web Interface")
         '
-        'HtmlLabel5
+        'ConnectorsWebLink
         '
-        Me.HtmlLabel5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel5.AutoScroll = True
-        Me.HtmlLabel5.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel5.AutoSize = False
-        Me.HtmlLabel5.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel5.Location = New System.Drawing.Point(17, 331)
-        Me.HtmlLabel5.Name = "HtmlLabel5"
-        Me.HtmlLabel5.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel5.TabIndex = 22
-        Me.HtmlLabel5.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel5, "Click here for Web Interface")
+        Me.ConnectorsWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.ConnectorsWebLink.AutoScroll = True
+        Me.ConnectorsWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.ConnectorsWebLink.AutoSize = False
+        Me.ConnectorsWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.ConnectorsWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ConnectorsWebLink.Location = New System.Drawing.Point(17, 331)
+        Me.ConnectorsWebLink.Name = "ConnectorsWebLink"
+        Me.ConnectorsWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.ConnectorsWebLink.TabIndex = 22
+        Me.ConnectorsWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.ConnectorsWebLink, "Click here for Web Interface")
         '
-        'HtmlLabel6
+        'LicenseWebLink
         '
-        Me.HtmlLabel6.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.HtmlLabel6.AutoScroll = True
-        Me.HtmlLabel6.AutoScrollMinSize = New System.Drawing.Size(152, 29)
-        Me.HtmlLabel6.AutoSize = False
-        Me.HtmlLabel6.BackColor = System.Drawing.SystemColors.Window
-        Me.HtmlLabel6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.HtmlLabel6.Location = New System.Drawing.Point(23, 331)
-        Me.HtmlLabel6.Name = "HtmlLabel6"
-        Me.HtmlLabel6.Size = New System.Drawing.Size(300, 35)
-        Me.HtmlLabel6.TabIndex = 22
-        Me.HtmlLabel6.Text = "http://localhost:8081"
-        Me.HtmlToolTip1.SetToolTip(Me.HtmlLabel6, "Click here for Web Interface")
+        Me.LicenseWebLink.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.LicenseWebLink.AutoScroll = True
+        Me.LicenseWebLink.AutoScrollMinSize = New System.Drawing.Size(152, 29)
+        Me.LicenseWebLink.AutoSize = False
+        Me.LicenseWebLink.BackColor = System.Drawing.SystemColors.Window
+        Me.LicenseWebLink.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LicenseWebLink.Location = New System.Drawing.Point(23, 331)
+        Me.LicenseWebLink.Name = "LicenseWebLink"
+        Me.LicenseWebLink.Size = New System.Drawing.Size(300, 35)
+        Me.LicenseWebLink.TabIndex = 22
+        Me.LicenseWebLink.Text = "http://localhost:8081"
+        Me.HtmlToolTip1.SetToolTip(Me.LicenseWebLink, "Click here for Web Interface")
         '
         'MetroLabel5
         '
@@ -429,19 +429,19 @@ Partial Class Form1
         '
         'InitialSettings
         '
-        Me.InitialSettings.Controls.Add(Me.HtmlLabel1)
-        Me.InitialSettings.Controls.Add(Me.MetroTile11)
+        Me.InitialSettings.Controls.Add(Me.InitialWebLink)
+        Me.InitialSettings.Controls.Add(Me.InitialSaveRestart)
         Me.InitialSettings.Controls.Add(Me.ExchangeDownloadFolder)
         Me.InitialSettings.Controls.Add(Me.ExchangeConfigFolder)
-        Me.InitialSettings.Controls.Add(Me.MetroTile10)
-        Me.InitialSettings.Controls.Add(Me.MetroTile9)
-        Me.InitialSettings.Controls.Add(Me.MetroTile7)
-        Me.InitialSettings.Controls.Add(Me.MetroTile6)
+        Me.InitialSettings.Controls.Add(Me.ChooseExchangeDownloadFolder)
+        Me.InitialSettings.Controls.Add(Me.ChooseExchangeConfigFolder)
+        Me.InitialSettings.Controls.Add(Me.ChooseAttachmentArchive)
+        Me.InitialSettings.Controls.Add(Me.ChooseHostConfigPath)
         Me.InitialSettings.Controls.Add(Me.folderpicker)
         Me.InitialSettings.Controls.Add(Me.POP3ConfigFolder)
         Me.InitialSettings.Controls.Add(Me.AttachmentArchive)
         Me.InitialSettings.Controls.Add(Me.HostConfigPath)
-        Me.InitialSettings.Controls.Add(Me.MetroTile8)
+        Me.InitialSettings.Controls.Add(Me.ChoosePOP3ConfigFolder)
         Me.InitialSettings.Controls.Add(Me.MailConfigPath)
         Me.InitialSettings.Controls.Add(Me.MetroLabel13)
         Me.InitialSettings.Controls.Add(Me.MetroLabel12)
@@ -463,70 +463,70 @@ Partial Class Form1
         Me.InitialSettings.VerticalScrollbarHighlightOnWheel = False
         Me.InitialSettings.VerticalScrollbarSize = 10
         '
-        'MetroTile11
+        'InitialSaveRestart
         '
-        Me.MetroTile11.ActiveControl = Nothing
-        Me.MetroTile11.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile11.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile11.Name = "MetroTile11"
-        Me.MetroTile11.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile11.TabIndex = 12
-        Me.MetroTile11.Text = "Save && Restart"
-        Me.MetroTile11.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile11.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile11.UseSelectable = True
+        Me.InitialSaveRestart.ActiveControl = Nothing
+        Me.InitialSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.InitialSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.InitialSaveRestart.Name = "InitialSaveRestart"
+        Me.InitialSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.InitialSaveRestart.TabIndex = 12
+        Me.InitialSaveRestart.Text = "Save && Restart"
+        Me.InitialSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.InitialSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.InitialSaveRestart.UseSelectable = True
         '
-        'MetroTile10
+        'ChooseExchangeDownloadFolder
         '
-        Me.MetroTile10.ActiveControl = Nothing
-        Me.MetroTile10.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile10.Location = New System.Drawing.Point(466, 256)
-        Me.MetroTile10.Name = "MetroTile10"
-        Me.MetroTile10.Size = New System.Drawing.Size(110, 23)
-        Me.MetroTile10.TabIndex = 11
-        Me.MetroTile10.Text = "..."
-        Me.MetroTile10.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile10.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile10.UseSelectable = True
+        Me.ChooseExchangeDownloadFolder.ActiveControl = Nothing
+        Me.ChooseExchangeDownloadFolder.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ChooseExchangeDownloadFolder.Location = New System.Drawing.Point(466, 256)
+        Me.ChooseExchangeDownloadFolder.Name = "ChooseExchangeDownloadFolder"
+        Me.ChooseExchangeDownloadFolder.Size = New System.Drawing.Size(110, 23)
+        Me.ChooseExchangeDownloadFolder.TabIndex = 11
+        Me.ChooseExchangeDownloadFolder.Text = "..."
+        Me.ChooseExchangeDownloadFolder.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ChooseExchangeDownloadFolder.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ChooseExchangeDownloadFolder.UseSelectable = True
         '
-        'MetroTile9
+        'ChooseExchangeConfigFolder
         '
-        Me.MetroTile9.ActiveControl = Nothing
-        Me.MetroTile9.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile9.Location = New System.Drawing.Point(466, 226)
-        Me.MetroTile9.Name = "MetroTile9"
-        Me.MetroTile9.Size = New System.Drawing.Size(110, 23)
-        Me.MetroTile9.TabIndex = 9
-        Me.MetroTile9.Text = "..."
-        Me.MetroTile9.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile9.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile9.UseSelectable = True
+        Me.ChooseExchangeConfigFolder.ActiveControl = Nothing
+        Me.ChooseExchangeConfigFolder.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ChooseExchangeConfigFolder.Location = New System.Drawing.Point(466, 226)
+        Me.ChooseExchangeConfigFolder.Name = "ChooseExchangeConfigFolder"
+        Me.ChooseExchangeConfigFolder.Size = New System.Drawing.Size(110, 23)
+        Me.ChooseExchangeConfigFolder.TabIndex = 9
+        Me.ChooseExchangeConfigFolder.Text = "..."
+        Me.ChooseExchangeConfigFolder.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ChooseExchangeConfigFolder.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ChooseExchangeConfigFolder.UseSelectable = True
         '
-        'MetroTile7
+        'ChooseAttachmentArchive
         '
-        Me.MetroTile7.ActiveControl = Nothing
-        Me.MetroTile7.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile7.Location = New System.Drawing.Point(466, 166)
-        Me.MetroTile7.Name = "MetroTile7"
-        Me.MetroTile7.Size = New System.Drawing.Size(110, 23)
-        Me.MetroTile7.TabIndex = 5
-        Me.MetroTile7.Text = "..."
-        Me.MetroTile7.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile7.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile7.UseSelectable = True
+        Me.ChooseAttachmentArchive.ActiveControl = Nothing
+        Me.ChooseAttachmentArchive.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ChooseAttachmentArchive.Location = New System.Drawing.Point(466, 166)
+        Me.ChooseAttachmentArchive.Name = "ChooseAttachmentArchive"
+        Me.ChooseAttachmentArchive.Size = New System.Drawing.Size(110, 23)
+        Me.ChooseAttachmentArchive.TabIndex = 5
+        Me.ChooseAttachmentArchive.Text = "..."
+        Me.ChooseAttachmentArchive.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ChooseAttachmentArchive.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ChooseAttachmentArchive.UseSelectable = True
         '
-        'MetroTile6
+        'ChooseHostConfigPath
         '
-        Me.MetroTile6.ActiveControl = Nothing
-        Me.MetroTile6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile6.Location = New System.Drawing.Point(466, 135)
-        Me.MetroTile6.Name = "MetroTile6"
-        Me.MetroTile6.Size = New System.Drawing.Size(110, 23)
-        Me.MetroTile6.TabIndex = 3
-        Me.MetroTile6.Text = "..."
-        Me.MetroTile6.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile6.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile6.UseSelectable = True
+        Me.ChooseHostConfigPath.ActiveControl = Nothing
+        Me.ChooseHostConfigPath.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ChooseHostConfigPath.Location = New System.Drawing.Point(466, 135)
+        Me.ChooseHostConfigPath.Name = "ChooseHostConfigPath"
+        Me.ChooseHostConfigPath.Size = New System.Drawing.Size(110, 23)
+        Me.ChooseHostConfigPath.TabIndex = 3
+        Me.ChooseHostConfigPath.Text = "..."
+        Me.ChooseHostConfigPath.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ChooseHostConfigPath.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ChooseHostConfigPath.UseSelectable = True
         '
         'folderpicker
         '
@@ -541,18 +541,18 @@ Partial Class Form1
         Me.folderpicker.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
         Me.folderpicker.UseSelectable = True
         '
-        'MetroTile8
+        'ChoosePOP3ConfigFolder
         '
-        Me.MetroTile8.ActiveControl = Nothing
-        Me.MetroTile8.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile8.Location = New System.Drawing.Point(466, 196)
-        Me.MetroTile8.Name = "MetroTile8"
-        Me.MetroTile8.Size = New System.Drawing.Size(110, 23)
-        Me.MetroTile8.TabIndex = 7
-        Me.MetroTile8.Text = "..."
-        Me.MetroTile8.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile8.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile8.UseSelectable = True
+        Me.ChoosePOP3ConfigFolder.ActiveControl = Nothing
+        Me.ChoosePOP3ConfigFolder.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ChoosePOP3ConfigFolder.Location = New System.Drawing.Point(466, 196)
+        Me.ChoosePOP3ConfigFolder.Name = "ChoosePOP3ConfigFolder"
+        Me.ChoosePOP3ConfigFolder.Size = New System.Drawing.Size(110, 23)
+        Me.ChoosePOP3ConfigFolder.TabIndex = 7
+        Me.ChoosePOP3ConfigFolder.Text = "..."
+        Me.ChoosePOP3ConfigFolder.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ChoosePOP3ConfigFolder.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ChoosePOP3ConfigFolder.UseSelectable = True
         '
         'MetroLabel13
         '
@@ -624,10 +624,10 @@ Partial Class Form1
         '
         'Tab_settings
         '
-        Me.Tab_settings.Controls.Add(Me.HtmlLabel2)
+        Me.Tab_settings.Controls.Add(Me.SettingsWebLink)
         Me.Tab_settings.Controls.Add(Me.MetroLabel5)
         Me.Tab_settings.Controls.Add(Me.MetroLabel7)
-        Me.Tab_settings.Controls.Add(Me.MetroTile1)
+        Me.Tab_settings.Controls.Add(Me.SettingsSaveRestart)
         Me.Tab_settings.Controls.Add(Me.MetroLabel6)
         Me.Tab_settings.Controls.Add(Me.MetroLabel1)
         Me.Tab_settings.Controls.Add(Me.MetroLabel4)
@@ -661,18 +661,18 @@ Partial Class Form1
         Me.MetroLabel7.TabIndex = 14
         Me.MetroLabel7.Text = "Use SSL"
         '
-        'MetroTile1
+        'SettingsSaveRestart
         '
-        Me.MetroTile1.ActiveControl = Nothing
-        Me.MetroTile1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile1.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile1.Name = "MetroTile1"
-        Me.MetroTile1.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile1.TabIndex = 8
-        Me.MetroTile1.Text = "Save && Restart"
-        Me.MetroTile1.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile1.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile1.UseSelectable = True
+        Me.SettingsSaveRestart.ActiveControl = Nothing
+        Me.SettingsSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.SettingsSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.SettingsSaveRestart.Name = "SettingsSaveRestart"
+        Me.SettingsSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.SettingsSaveRestart.TabIndex = 8
+        Me.SettingsSaveRestart.Text = "Save && Restart"
+        Me.SettingsSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.SettingsSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.SettingsSaveRestart.UseSelectable = True
         '
         'MetroLabel6
         '
@@ -812,7 +812,7 @@ Partial Class Form1
         '
         'ConfigTab
         '
-        Me.ConfigTab.Controls.Add(Me.HtmlLabel3)
+        Me.ConfigTab.Controls.Add(Me.ConfigWebLink)
         Me.ConfigTab.Controls.Add(Me.IPWL)
         Me.ConfigTab.Controls.Add(Me.IPBL)
         Me.ConfigTab.Controls.Add(Me.DomainBL)
@@ -821,7 +821,7 @@ Partial Class Form1
         Me.ConfigTab.Controls.Add(Me.LocalIPs)
         Me.ConfigTab.Controls.Add(Me.Endpoints)
         Me.ConfigTab.Controls.Add(Me.AutoBL)
-        Me.ConfigTab.Controls.Add(Me.MetroTile3)
+        Me.ConfigTab.Controls.Add(Me.ConfigSaveRestart)
         Me.ConfigTab.HorizontalScrollbarBarColor = True
         Me.ConfigTab.HorizontalScrollbarHighlightOnWheel = False
         Me.ConfigTab.HorizontalScrollbarSize = 10
@@ -911,24 +911,24 @@ Partial Class Form1
         Me.AutoBL.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
         Me.AutoBL.UseSelectable = True
         '
-        'MetroTile3
+        'ConfigSaveRestart
         '
-        Me.MetroTile3.ActiveControl = Nothing
-        Me.MetroTile3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile3.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile3.Name = "MetroTile3"
-        Me.MetroTile3.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile3.TabIndex = 9
-        Me.MetroTile3.Text = "Save && Restart"
-        Me.MetroTile3.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile3.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile3.UseSelectable = True
+        Me.ConfigSaveRestart.ActiveControl = Nothing
+        Me.ConfigSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ConfigSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.ConfigSaveRestart.Name = "ConfigSaveRestart"
+        Me.ConfigSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.ConfigSaveRestart.TabIndex = 9
+        Me.ConfigSaveRestart.Text = "Save && Restart"
+        Me.ConfigSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ConfigSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ConfigSaveRestart.UseSelectable = True
         '
         'tab_server
         '
-        Me.tab_server.Controls.Add(Me.HtmlLabel4)
-        Me.tab_server.Controls.Add(Me.LibrayIDs)
-        Me.tab_server.Controls.Add(Me.MetroTile4)
+        Me.tab_server.Controls.Add(Me.ServerWebLink)
+        Me.tab_server.Controls.Add(Me.LibraryIDs)
+        Me.tab_server.Controls.Add(Me.ServerSaveRestart)
         Me.tab_server.Controls.Add(Me.ServerByUser)
         Me.tab_server.Controls.Add(Me.UDMappings)
         Me.tab_server.Controls.Add(Me.ServerByDomain)
@@ -944,29 +944,29 @@ Partial Class Form1
         Me.tab_server.VerticalScrollbarHighlightOnWheel = False
         Me.tab_server.VerticalScrollbarSize = 10
         '
-        'LibrayIDs
+        'LibraryIDs
         '
-        Me.LibrayIDs.ActiveControl = Nothing
-        Me.LibrayIDs.Location = New System.Drawing.Point(15, 97)
-        Me.LibrayIDs.Name = "LibrayIDs"
-        Me.LibrayIDs.Size = New System.Drawing.Size(144, 54)
-        Me.LibrayIDs.TabIndex = 5
-        Me.LibrayIDs.Text = "Library IDs"
-        Me.LibrayIDs.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.LibrayIDs.UseSelectable = True
+        Me.LibraryIDs.ActiveControl = Nothing
+        Me.LibraryIDs.Location = New System.Drawing.Point(15, 97)
+        Me.LibraryIDs.Name = "LibraryIDs"
+        Me.LibraryIDs.Size = New System.Drawing.Size(144, 54)
+        Me.LibraryIDs.TabIndex = 5
+        Me.LibraryIDs.Text = "Library IDs"
+        Me.LibraryIDs.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.LibraryIDs.UseSelectable = True
         '
-        'MetroTile4
+        'ServerSaveRestart
         '
-        Me.MetroTile4.ActiveControl = Nothing
-        Me.MetroTile4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile4.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile4.Name = "MetroTile4"
-        Me.MetroTile4.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile4.TabIndex = 4
-        Me.MetroTile4.Text = "Save && Restart"
-        Me.MetroTile4.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile4.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile4.UseSelectable = True
+        Me.ServerSaveRestart.ActiveControl = Nothing
+        Me.ServerSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ServerSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.ServerSaveRestart.Name = "ServerSaveRestart"
+        Me.ServerSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.ServerSaveRestart.TabIndex = 4
+        Me.ServerSaveRestart.Text = "Save && Restart"
+        Me.ServerSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ServerSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ServerSaveRestart.UseSelectable = True
         '
         'ServerByUser
         '
@@ -1003,11 +1003,11 @@ Partial Class Form1
         '
         'Connectors
         '
-        Me.Connectors.Controls.Add(Me.HtmlLabel5)
+        Me.Connectors.Controls.Add(Me.ConnectorsWebLink)
         Me.Connectors.Controls.Add(Me.ExchangeConfig)
         Me.Connectors.Controls.Add(Me.POP3Config)
         Me.Connectors.Controls.Add(Me.pop3label)
-        Me.Connectors.Controls.Add(Me.MetroTile5)
+        Me.Connectors.Controls.Add(Me.ConnectorsSaveRestart)
         Me.Connectors.Controls.Add(Me.ExchangeLabel)
         Me.Connectors.Controls.Add(Me.ExchangeToggle)
         Me.Connectors.Controls.Add(Me.POP3Toggle)
@@ -1054,18 +1054,18 @@ Partial Class Form1
         Me.pop3label.TabIndex = 21
         Me.pop3label.Text = "POP3 Connector:"
         '
-        'MetroTile5
+        'ConnectorsSaveRestart
         '
-        Me.MetroTile5.ActiveControl = Nothing
-        Me.MetroTile5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile5.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile5.Name = "MetroTile5"
-        Me.MetroTile5.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile5.TabIndex = 4
-        Me.MetroTile5.Text = "Save && Restart"
-        Me.MetroTile5.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile5.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile5.UseSelectable = True
+        Me.ConnectorsSaveRestart.ActiveControl = Nothing
+        Me.ConnectorsSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ConnectorsSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.ConnectorsSaveRestart.Name = "ConnectorsSaveRestart"
+        Me.ConnectorsSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.ConnectorsSaveRestart.TabIndex = 4
+        Me.ConnectorsSaveRestart.Text = "Save && Restart"
+        Me.ConnectorsSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.ConnectorsSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.ConnectorsSaveRestart.UseSelectable = True
         '
         'ExchangeLabel
         '
@@ -1270,10 +1270,10 @@ Partial Class Form1
         'lictab
         '
         Me.lictab.Controls.Add(Me.LicenseLabel)
-        Me.lictab.Controls.Add(Me.HtmlLabel6)
+        Me.lictab.Controls.Add(Me.LicenseWebLink)
         Me.lictab.Controls.Add(Me.lictext)
         Me.lictab.Controls.Add(Me.liclabel)
-        Me.lictab.Controls.Add(Me.MetroTile2)
+        Me.lictab.Controls.Add(Me.LicenseSaveRestart)
         Me.lictab.HorizontalScrollbarBarColor = True
         Me.lictab.HorizontalScrollbarHighlightOnWheel = False
         Me.lictab.HorizontalScrollbarSize = 10
@@ -1320,18 +1320,18 @@ Partial Class Form1
         Me.liclabel.TabIndex = 20
         Me.liclabel.Text = "Please copy && paste your licensekey below:"
         '
-        'MetroTile2
+        'LicenseSaveRestart
         '
-        Me.MetroTile2.ActiveControl = Nothing
-        Me.MetroTile2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile2.Location = New System.Drawing.Point(406, 316)
-        Me.MetroTile2.Name = "MetroTile2"
-        Me.MetroTile2.Size = New System.Drawing.Size(170, 50)
-        Me.MetroTile2.TabIndex = 19
-        Me.MetroTile2.Text = "Save && Restart"
-        Me.MetroTile2.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
-        Me.MetroTile2.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile2.UseSelectable = True
+        Me.LicenseSaveRestart.ActiveControl = Nothing
+        Me.LicenseSaveRestart.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.LicenseSaveRestart.Location = New System.Drawing.Point(406, 316)
+        Me.LicenseSaveRestart.Name = "LicenseSaveRestart"
+        Me.LicenseSaveRestart.Size = New System.Drawing.Size(170, 50)
+        Me.LicenseSaveRestart.TabIndex = 19
+        Me.LicenseSaveRestart.Text = "Save && Restart"
+        Me.LicenseSaveRestart.TileTextFontSize = MetroFramework.MetroTileTextSize.Tall
+        Me.LicenseSaveRestart.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.LicenseSaveRestart.UseSelectable = True
         '
         'Form1
         '

@@ -199,12 +199,12 @@ Partial Public Class Form1
         If _SaveAndRestartServiceLock = False Then
             _SaveAndRestartServiceLock = True
 
-            MetroTile1.Enabled = False
-            MetroTile2.Enabled = False
-            MetroTile3.Enabled = False
-            MetroTile4.Enabled = False
-            MetroTile5.Enabled = False
-            MetroTile11.Enabled = False
+            SettingsSaveRestart.Enabled = False
+            LicenseSaveRestart.Enabled = False
+            ConfigSaveRestart.Enabled = False
+            ServerSaveRestart.Enabled = False
+            ConnectorsSaveRestart.Enabled = False
+            InitialSaveRestart.Enabled = False
 
             ' The length test counts the raw text, so eleven spaces pass it. The Trim checks
             ' inside then skip all three saves, and only the box is cleared.
@@ -221,12 +221,12 @@ Partial Public Class Form1
             ' Runs whether or not a licence key was entered.
             StartServiceWindow()
 
-            MetroTile1.Enabled = True
-            MetroTile2.Enabled = True
-            MetroTile3.Enabled = True
-            MetroTile4.Enabled = True
-            MetroTile5.Enabled = True
-            MetroTile11.Enabled = True
+            SettingsSaveRestart.Enabled = True
+            LicenseSaveRestart.Enabled = True
+            ConfigSaveRestart.Enabled = True
+            ServerSaveRestart.Enabled = True
+            ConnectorsSaveRestart.Enabled = True
+            InitialSaveRestart.Enabled = True
 
             _SaveAndRestartServiceLock = False
         End If

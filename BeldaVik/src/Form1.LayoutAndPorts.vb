@@ -85,16 +85,16 @@ Partial Public Class Form1
         liclabel.Left = MetroLabel1.Left
         LicenseLabel.Left = liclabel.Left
         lictext.Left = liclabel.Left
-        ' Tiles 2 to 5 are stacked on MetroTile1's exact bounds, so every tab's tile occupies the
-        ' same spot.
-        MetroTile2.Location = MetroTile1.Location : MetroTile2.Size = MetroTile1.Size
-        MetroTile3.Location = MetroTile1.Location : MetroTile3.Size = MetroTile1.Size
-        MetroTile4.Location = MetroTile1.Location : MetroTile4.Size = MetroTile1.Size
-        MetroTile5.Location = MetroTile1.Location : MetroTile5.Size = MetroTile1.Size
+        ' The other tabs' Save & Restart tiles are stacked on SettingsSaveRestart's exact bounds, so
+        ' every tab's tile occupies the same spot.
+        LicenseSaveRestart.Location = SettingsSaveRestart.Location : LicenseSaveRestart.Size = SettingsSaveRestart.Size
+        ConfigSaveRestart.Location = SettingsSaveRestart.Location : ConfigSaveRestart.Size = SettingsSaveRestart.Size
+        ServerSaveRestart.Location = SettingsSaveRestart.Location : ServerSaveRestart.Size = SettingsSaveRestart.Size
+        ConnectorsSaveRestart.Location = SettingsSaveRestart.Location : ConnectorsSaveRestart.Size = SettingsSaveRestart.Size
 
         ' The license text is stretched so that its right edge meets the right edge of the stacked
         ' tiles.
-        lictext.Width = MetroTile2.Left + MetroTile2.Width - lictext.Left
+        lictext.Width = LicenseSaveRestart.Left + LicenseSaveRestart.Width - lictext.Left
 
         'Archive Tab
         LocalIPs.Width = LocalDomains.Width : Endpoints.Width = LocalDomains.Width
@@ -104,8 +104,8 @@ Partial Public Class Form1
         ' With Settings.Width 700 and a tile right edge of 600, AddToX is 20 and each button is
         ' (600 - 60) \ 3 = 180 wide. The width is positive only while BaseButtonX exceeds 3 *
         ' AddToX.
-        AddToX = CType((Settings.Width - (MetroTile3.Left + MetroTile3.Width)) * 0.2, Integer)
-        BaseButtonX = MetroTile3.Left + MetroTile3.Width
+        AddToX = CType((Settings.Width - (ConfigSaveRestart.Left + ConfigSaveRestart.Width)) * 0.2, Integer)
+        BaseButtonX = ConfigSaveRestart.Left + ConfigSaveRestart.Width
         ' Spaces in the caption become line breaks, so multi-word captions stack one word per line
         ' on the tall buttons.
         LocalDomains.Text = Replace(LocalDomains.Text, " ", vbNewLine)
@@ -172,15 +172,15 @@ Partial Public Class Form1
         ExchangeConfig.Left = LocalIPs.Left : ExchangeConfig.Top = DomainBL.Top : ExchangeConfig.Size = LocalIPs.Size
         ExchangeConfig.Text = "Configure" & vbNewLine & "Exchange Connector"
 
-        MetroTile2.Location = MetroTile1.Location : MetroTile2.Size = MetroTile1.Size
-        MetroTile3.Location = MetroTile1.Location : MetroTile3.Size = MetroTile1.Size
-        MetroTile4.Location = MetroTile1.Location : MetroTile4.Size = MetroTile1.Size
-        MetroTile5.Location = MetroTile1.Location : MetroTile5.Size = MetroTile1.Size
+        LicenseSaveRestart.Location = SettingsSaveRestart.Location : LicenseSaveRestart.Size = SettingsSaveRestart.Size
+        ConfigSaveRestart.Location = SettingsSaveRestart.Location : ConfigSaveRestart.Size = SettingsSaveRestart.Size
+        ServerSaveRestart.Location = SettingsSaveRestart.Location : ServerSaveRestart.Size = SettingsSaveRestart.Size
+        ConnectorsSaveRestart.Location = SettingsSaveRestart.Location : ConnectorsSaveRestart.Size = SettingsSaveRestart.Size
 
         otherSSL.Text = "Configure" & vbNewLine & "other ports" : otherSSL.Left = MetroLabel19.Left : otherSSL.Top = ChooseWebCert.Top
-        ' UDMappings and LibrayIDs take over the IPWL and DomainWL cells.
+        ' UDMappings and LibraryIDs take over the IPWL and DomainWL cells.
         UDMappings.Location = IPWL.Location : UDMappings.Size = IPWL.Size
-        LibrayIDs.Location = DomainWL.Location : LibrayIDs.Size = DomainWL.Size
+        LibraryIDs.Location = DomainWL.Location : LibraryIDs.Size = DomainWL.Size
 
         ' PositionHTML reads positions set above, so it has to run last.
         PositionHTML()
@@ -192,18 +192,18 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub PositionHTML()
         On Error Resume Next
-        HtmlLabel1.Left = MetroLabel12.Location.X
-        HtmlLabel1.Top = MetroTile11.Top + MetroTile11.Height - HtmlLabel1.Height
-        HtmlLabel2.Left = MetroLabel1.Location.X
-        HtmlLabel2.Top = MetroTile1.Top + MetroTile1.Height - HtmlLabel2.Height
-        HtmlLabel3.Left = LocalDomains.Location.X
-        HtmlLabel3.Top = MetroTile3.Top + MetroTile3.Height - HtmlLabel3.Height
-        HtmlLabel4.Left = ServerByDomain.Location.X
-        HtmlLabel4.Top = MetroTile4.Top + MetroTile4.Height - HtmlLabel4.Height
-        HtmlLabel5.Left = POP3Config.Location.X
-        HtmlLabel5.Top = MetroTile5.Top + MetroTile5.Height - HtmlLabel5.Height
-        HtmlLabel6.Left = liclabel.Location.X
-        HtmlLabel6.Top = MetroTile2.Top + MetroTile2.Height - HtmlLabel6.Height
+        InitialWebLink.Left = MetroLabel12.Location.X
+        InitialWebLink.Top = InitialSaveRestart.Top + InitialSaveRestart.Height - InitialWebLink.Height
+        SettingsWebLink.Left = MetroLabel1.Location.X
+        SettingsWebLink.Top = SettingsSaveRestart.Top + SettingsSaveRestart.Height - SettingsWebLink.Height
+        ConfigWebLink.Left = LocalDomains.Location.X
+        ConfigWebLink.Top = ConfigSaveRestart.Top + ConfigSaveRestart.Height - ConfigWebLink.Height
+        ServerWebLink.Left = ServerByDomain.Location.X
+        ServerWebLink.Top = ServerSaveRestart.Top + ServerSaveRestart.Height - ServerWebLink.Height
+        ConnectorsWebLink.Left = POP3Config.Location.X
+        ConnectorsWebLink.Top = ConnectorsSaveRestart.Top + ConnectorsSaveRestart.Height - ConnectorsWebLink.Height
+        LicenseWebLink.Left = liclabel.Location.X
+        LicenseWebLink.Top = LicenseSaveRestart.Top + LicenseSaveRestart.Height - LicenseWebLink.Height
         Err.Clear()
     End Sub
     ''' <summary>
@@ -219,9 +219,9 @@ Partial Public Class Form1
     ''' only after LoadSettings, so text changes made while loading are not written back to the
     ''' registry.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+    Private Sub StartupTimer_Tick(sender As Object, e As EventArgs) Handles StartupTimer.Tick
         On Error Resume Next
-        Timer1.Enabled = False
+        StartupTimer.Enabled = False
         PositionComponents()
         LoadSettings()
         _FormStarting = False
@@ -329,10 +329,10 @@ Partial Public Class Form1
         End If
         Err.Clear()
     End Sub
-    Private Sub MetroTile1_Click(sender As Object, e As EventArgs) Handles MetroTile1.Click
+    Private Sub SettingsSaveRestart_Click(sender As Object, e As EventArgs) Handles SettingsSaveRestart.Click
         On Error Resume Next
         ' A click starts a save and restart only while the tile is enabled.
-        If MetroTile1.Enabled = True Then
+        If SettingsSaveRestart.Enabled = True Then
             SaveAndRestartService()
         End If
         Err.Clear()

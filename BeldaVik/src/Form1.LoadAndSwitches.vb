@@ -234,8 +234,8 @@ Partial Public Class Form1
             ' above, while the lock is still held.
             Application.DoEvents()
 
-            Timer2.Interval = 100
-            Timer2.Enabled = True
+            LicenseTimer.Interval = 100
+            LicenseTimer.Enabled = True
 
             ' Released last, so switch changes the user makes from now on are saved.
             _LoadSettingsLock = False
@@ -422,8 +422,8 @@ Title:
         _FormStarting = True
 
         ' Both timers stay off while the tab is being restored.
-        Timer1.Enabled = False
-        Timer2.Enabled = False
+        StartupTimer.Enabled = False
+        LicenseTimer.Enabled = False
 
         If Trim(lastTab) = "" Then
             Settings.SelectedIndex = 0
@@ -435,8 +435,8 @@ Title:
             End If
         End If
 
-        Timer1.Interval = 100
-        Timer1.Enabled = True
+        StartupTimer.Interval = 100
+        StartupTimer.Enabled = True
 
         ' Gives the window a non-blank title, so the switch handlers stop treating a blank title
         ' as start-up. _FormStarting itself is not cleared in this method.

@@ -99,16 +99,16 @@ Partial Public Class Form1
     ''' The Enabled check means the save-and-restart only runs while the tile is enabled, even if
     ''' its Click is raised.
     ''' </summary>
-    Private Sub MetroTile2_Click(sender As Object, e As EventArgs) Handles MetroTile2.Click
+    Private Sub LicenseSaveRestart_Click(sender As Object, e As EventArgs) Handles LicenseSaveRestart.Click
         On Error Resume Next
-        If MetroTile2.Enabled = True Then
+        If LicenseSaveRestart.Enabled = True Then
             SaveAndRestartService()
         End If
         Err.Clear()
     End Sub
-    Private Sub MetroTile3_Click(sender As Object, e As EventArgs) Handles MetroTile3.Click
+    Private Sub ConfigSaveRestart_Click(sender As Object, e As EventArgs) Handles ConfigSaveRestart.Click
         On Error Resume Next
-        If MetroTile3.Enabled = True Then
+        If ConfigSaveRestart.Enabled = True Then
             SaveAndRestartService()
         End If
         Err.Clear()
@@ -334,8 +334,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' The folder pickers all keep a result only if it is non-blank and names an existing
     ''' directory, and they add a trailing backslash. For example, "C:\Mail" becomes "C:\Mail\", and
-    ''' a blank result leaves the text box unchanged. They only change text boxes; MetroTile11_Click
-    ''' does the registry writes.
+    ''' a blank result leaves the text box unchanged. They only change text boxes;
+    ''' InitialSaveRestart_Click does the registry writes.
     ''' </summary>
     Private Sub folderpicker_Click(sender As Object, e As EventArgs) Handles folderpicker.Click
         On Error Resume Next
@@ -349,7 +349,7 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile6_Click(sender As Object, e As EventArgs) Handles MetroTile6.Click
+    Private Sub ChooseHostConfigPath_Click(sender As Object, e As EventArgs) Handles ChooseHostConfigPath.Click
         On Error Resume Next
         Dim ResultDirectory As String = XFolderBrowserDialog.ShowDialog("Choose Hosts Configuration Folder", HostConfigPath.Text)
         If Trim(ResultDirectory) <> "" Then
@@ -361,7 +361,7 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile7_Click(sender As Object, e As EventArgs) Handles MetroTile7.Click
+    Private Sub ChooseAttachmentArchive_Click(sender As Object, e As EventArgs) Handles ChooseAttachmentArchive.Click
         On Error Resume Next
         Dim ResultDirectory As String = XFolderBrowserDialog.ShowDialog("Choose Mail Archive Folder", AttachmentArchive.Text)
         If Trim(ResultDirectory) <> "" Then
@@ -373,7 +373,7 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile8_Click(sender As Object, e As EventArgs) Handles MetroTile8.Click
+    Private Sub ChoosePOP3ConfigFolder_Click(sender As Object, e As EventArgs) Handles ChoosePOP3ConfigFolder.Click
         On Error Resume Next
         Dim ResultDirectory As String = XFolderBrowserDialog.ShowDialog("Choose POP3 Configuration Folder", POP3ConfigFolder.Text)
         If Trim(ResultDirectory) <> "" Then
@@ -385,7 +385,7 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile9_Click(sender As Object, e As EventArgs) Handles MetroTile9.Click
+    Private Sub ChooseExchangeConfigFolder_Click(sender As Object, e As EventArgs) Handles ChooseExchangeConfigFolder.Click
         On Error Resume Next
         Dim ResultDirectory As String = XFolderBrowserDialog.ShowDialog("Choose Exchange Configuration Folder", ExchangeConfigFolder.Text)
         If Trim(ResultDirectory) <> "" Then
@@ -397,7 +397,7 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile10_Click(sender As Object, e As EventArgs) Handles MetroTile10.Click
+    Private Sub ChooseExchangeDownloadFolder_Click(sender As Object, e As EventArgs) Handles ChooseExchangeDownloadFolder.Click
         On Error Resume Next
         Dim ResultDirectory As String = XFolderBrowserDialog.ShowDialog("Choose Exchange Temp Folder", ExchangeDownloadFolder.Text)
         If Trim(ResultDirectory) <> "" Then
@@ -409,22 +409,22 @@ Partial Public Class Form1
         Err.Clear()
     End Sub
     ''' <summary>
-    ''' Re-entry guard for MetroTile11_Click. The tile is also disabled while the handler runs.
+    ''' Re-entry guard for InitialSaveRestart_Click. The tile is also disabled while the handler runs.
     ''' </summary>
-    Dim MetroTile11_ClickLock As Boolean = False
+    Dim InitialSaveRestart_ClickLock As Boolean = False
     ''' <summary>
     ''' Stores the six folder text boxes in the registry. A non-blank entry is created on disk if
     ''' missing. If it still does not exist afterwards, because creation failed and its error was
     ''' skipped, that folder is not stored. For example, a missing "D:\Archive" is created and
     ''' stored as "D:\Archive\". The POP3 folder goes under the POP3 key and the other five under
-    ''' SMTP. After the loop, the same sender and arguments go on to MetroTile1_Click.
+    ''' SMTP. After the loop, the same sender and arguments go on to SettingsSaveRestart_Click.
     ''' </summary>
-    Private Sub MetroTile11_Click(sender As Object, e As EventArgs) Handles MetroTile11.Click
+    Private Sub InitialSaveRestart_Click(sender As Object, e As EventArgs) Handles InitialSaveRestart.Click
         On Error Resume Next
         Dim Counter As Integer = 0, ResultDirectory As String = "", RegPath As String = ""
-        If MetroTile11_ClickLock = False Then
-            MetroTile11_ClickLock = True
-            MetroTile11.Enabled = False
+        If InitialSaveRestart_ClickLock = False Then
+            InitialSaveRestart_ClickLock = True
+            InitialSaveRestart.Enabled = False
             For Counter = 1 To 6
                 ResultDirectory = ""
                 RegPath = ""
@@ -460,36 +460,36 @@ Partial Public Class Form1
                     End If
                 End If
             Next Counter
-            MetroTile1_Click(sender, e)
-            MetroTile11.Enabled = True
+            SettingsSaveRestart_Click(sender, e)
+            InitialSaveRestart.Enabled = True
             ' Under On Error Resume Next execution still reaches these lines after a failed step,
             ' so the tile is re-enabled and the lock released.
-            MetroTile11_ClickLock = False
+            InitialSaveRestart_ClickLock = False
         End If
         Err.Clear()
     End Sub
 
     ''' <summary>
-    ''' Keeps the tile disabled for the length of the MetroTile1_Click call, then enables it again.
-    ''' MetroTile5_Click does the same for its own tile.
+    ''' Keeps the tile disabled for the length of the SettingsSaveRestart_Click call, then enables it
+    ''' again. ConnectorsSaveRestart_Click does the same for its own tile.
     ''' </summary>
-    Private Sub MetroTile4_Click(sender As Object, e As EventArgs) Handles MetroTile4.Click
+    Private Sub ServerSaveRestart_Click(sender As Object, e As EventArgs) Handles ServerSaveRestart.Click
         On Error Resume Next
-        MetroTile4.Enabled = False
-        MetroTile1_Click(sender, e)
-        MetroTile4.Enabled = True
+        ServerSaveRestart.Enabled = False
+        SettingsSaveRestart_Click(sender, e)
+        ServerSaveRestart.Enabled = True
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile5_Click(sender As Object, e As EventArgs) Handles MetroTile5.Click
+    Private Sub ConnectorsSaveRestart_Click(sender As Object, e As EventArgs) Handles ConnectorsSaveRestart.Click
         On Error Resume Next
-        MetroTile5.Enabled = False
-        MetroTile1_Click(sender, e)
-        MetroTile5.Enabled = True
+        ConnectorsSaveRestart.Enabled = False
+        SettingsSaveRestart_Click(sender, e)
+        ConnectorsSaveRestart.Enabled = True
         Err.Clear()
     End Sub
 
-    Private Sub LibrayIDs_Click(sender As Object, e As EventArgs) Handles LibrayIDs.Click
+    Private Sub LibraryIDs_Click(sender As Object, e As EventArgs) Handles LibraryIDs.Click
         On Error Resume Next
         Me.TopMost = False
         _IniForm.Dispose()
@@ -522,51 +522,51 @@ Partial Public Class Form1
 
     Private Sub ChangeHTMLLabelPort(portSTR As String)
         On Error Resume Next
-        HtmlLabel1.Text = "http://localhost:" & portSTR
-        HtmlLabel2.Text = "http://localhost:" & portSTR
-        HtmlLabel3.Text = "http://localhost:" & portSTR
-        HtmlLabel4.Text = "http://localhost:" & portSTR
-        HtmlLabel5.Text = "http://localhost:" & portSTR
-        HtmlLabel6.Text = "http://localhost:" & portSTR
+        InitialWebLink.Text = "http://localhost:" & portSTR
+        SettingsWebLink.Text = "http://localhost:" & portSTR
+        ConfigWebLink.Text = "http://localhost:" & portSTR
+        ServerWebLink.Text = "http://localhost:" & portSTR
+        ConnectorsWebLink.Text = "http://localhost:" & portSTR
+        LicenseWebLink.Text = "http://localhost:" & portSTR
         Err.Clear()
     End Sub
     ''' <summary>
     ''' The label's own text is the URL passed to NavigateWebURL, so a click opens whatever address
     ''' the label currently shows, such as one set by ChangeHTMLLabelPort.
     ''' </summary>
-    Private Sub HtmlLabel1_Click(sender As Object, e As EventArgs) Handles HtmlLabel1.Click
+    Private Sub InitialWebLink_Click(sender As Object, e As EventArgs) Handles InitialWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel1.Text)
+        NavigateWebURL(InitialWebLink.Text)
         Err.Clear()
     End Sub
 
-    Private Sub HtmlLabel2_Click(sender As Object, e As EventArgs) Handles HtmlLabel2.Click
+    Private Sub SettingsWebLink_Click(sender As Object, e As EventArgs) Handles SettingsWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel2.Text)
+        NavigateWebURL(SettingsWebLink.Text)
         Err.Clear()
     End Sub
 
-    Private Sub HtmlLabel3_Click(sender As Object, e As EventArgs) Handles HtmlLabel3.Click
+    Private Sub ConfigWebLink_Click(sender As Object, e As EventArgs) Handles ConfigWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel3.Text)
+        NavigateWebURL(ConfigWebLink.Text)
         Err.Clear()
     End Sub
 
-    Private Sub HtmlLabel4_Click(sender As Object, e As EventArgs) Handles HtmlLabel4.Click
+    Private Sub ServerWebLink_Click(sender As Object, e As EventArgs) Handles ServerWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel4.Text)
+        NavigateWebURL(ServerWebLink.Text)
         Err.Clear()
     End Sub
 
-    Private Sub HtmlLabel5_Click(sender As Object, e As EventArgs) Handles HtmlLabel5.Click
+    Private Sub ConnectorsWebLink_Click(sender As Object, e As EventArgs) Handles ConnectorsWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel5.Text)
+        NavigateWebURL(ConnectorsWebLink.Text)
         Err.Clear()
     End Sub
 
-    Private Sub HtmlLabel6_Click(sender As Object, e As EventArgs) Handles HtmlLabel6.Click
+    Private Sub LicenseWebLink_Click(sender As Object, e As EventArgs) Handles LicenseWebLink.Click
         On Error Resume Next
-        NavigateWebURL(HtmlLabel6.Text)
+        NavigateWebURL(LicenseWebLink.Text)
         Err.Clear()
     End Sub
     Private FillInitialPageLock As Boolean = False

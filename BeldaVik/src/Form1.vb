@@ -44,25 +44,25 @@ Partial Public Class Form1
     Friend WithEvents MailConfigPath As MetroFramework.Controls.MetroTextBox
     Friend WithEvents MetroLabel13 As MetroFramework.Controls.MetroLabel
     Friend WithEvents MetroLabel11 As MetroFramework.Controls.MetroLabel
-    Friend WithEvents MetroTile10 As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile9 As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile8 As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile7 As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile6 As MetroFramework.Controls.MetroTile
+    Friend WithEvents ChooseExchangeDownloadFolder As MetroFramework.Controls.MetroTile
+    Friend WithEvents ChooseExchangeConfigFolder As MetroFramework.Controls.MetroTile
+    Friend WithEvents ChoosePOP3ConfigFolder As MetroFramework.Controls.MetroTile
+    Friend WithEvents ChooseAttachmentArchive As MetroFramework.Controls.MetroTile
+    Friend WithEvents ChooseHostConfigPath As MetroFramework.Controls.MetroTile
     Friend WithEvents folderpicker As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile11 As MetroFramework.Controls.MetroTile
+    Friend WithEvents InitialSaveRestart As MetroFramework.Controls.MetroTile
     ''' <summary>
     ''' SelectedPath is meaningful only after ShowDialog returns DialogResult.OK. A cancelled dialog
     ''' leaves whatever path was there before.
     ''' </summary>
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
-    Friend WithEvents LibrayIDs As MetroFramework.Controls.MetroTile
-    Friend WithEvents HtmlLabel2 As MetroFramework.Drawing.Html.HtmlLabel
-    Friend WithEvents HtmlLabel1 As MetroFramework.Drawing.Html.HtmlLabel
-    Friend WithEvents HtmlLabel3 As MetroFramework.Drawing.Html.HtmlLabel
-    Friend WithEvents HtmlLabel4 As MetroFramework.Drawing.Html.HtmlLabel
-    Friend WithEvents HtmlLabel5 As MetroFramework.Drawing.Html.HtmlLabel
-    Friend WithEvents HtmlLabel6 As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents LibraryIDs As MetroFramework.Controls.MetroTile
+    Friend WithEvents SettingsWebLink As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents InitialWebLink As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents ConfigWebLink As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents ServerWebLink As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents ConnectorsWebLink As MetroFramework.Drawing.Html.HtmlLabel
+    Friend WithEvents LicenseWebLink As MetroFramework.Drawing.Html.HtmlLabel
     Friend WithEvents MetroLabel14 As MetroFramework.Controls.MetroLabel
     Friend WithEvents MetroLabel15 As MetroFramework.Controls.MetroLabel
     Friend WithEvents MetroLabel16 As MetroFramework.Controls.MetroLabel
@@ -81,10 +81,10 @@ Partial Public Class Form1
     Friend WithEvents LicenseLabel As MetroFramework.Controls.MetroLabel
     Friend WithEvents otherSSL As MetroFramework.Controls.MetroTile
     ''' <summary>
-    ''' Timer2 is a separate timer of the same kind as Timer1, with its own interval and Enabled
-    ''' state, so the two tick independently.
+    ''' LicenseTimer is a separate timer of the same kind as StartupTimer, with its own interval and
+    ''' Enabled state, so the two tick independently.
     ''' </summary>
-    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents LicenseTimer As System.Windows.Forms.Timer
 
     ''' <summary>
     ''' These form references start as Nothing, so code that uses one has to create the form or test

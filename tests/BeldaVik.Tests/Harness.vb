@@ -108,7 +108,7 @@ Module Harness
     Public Function OpenMain() As Form1
         Dim Main As New Form1()
         Main.Show()
-        Pump(Function() Not Main.Timer1.Enabled AndAlso Not Main.Timer2.Enabled, 60)
+        Pump(Function() Not Main.StartupTimer.Enabled AndAlso Not Main.LicenseTimer.Enabled, 60)
         Return Main
     End Function
 

@@ -18,7 +18,7 @@ Public Class InitialSettingsTests
 
                        Main.AttachmentArchive.Text = InstallDir & "\Archive"
                        Folders(0) = InstallDir & "\Archive\"
-                       Main.MetroTile11.PerformClick()
+                       Main.InitialSaveRestart.PerformClick()
                        Dim Keys = {"SMTP\AttachmentArchive", "SMTP\ExchangeConfigFolder", "SMTP\ExchangeDownloadFolder", "SMTP\HostConfigPath", "SMTP\MailConfigPath", "POP3\POP3ConfigFolder"}
                        Assert.Equal(Folders, Keys.Select(Function(Key) GetReg("HKLM\Software\Selravio\" & Key)))
                        Assert.True(Directory.Exists(Folders(0)))
@@ -50,7 +50,7 @@ Public Class InitialSettingsTests
                        For Each Answer As String In {"Cancel", "OK"}
                            Main.AttachmentArchive.Text = Chosen
                            WhenOpen(Of Form)(Sub(Picker) Picker.Controls.OfType(Of Button)().First(Function(Tile) Tile.Text = Answer).PerformClick(), Close:=False)
-                           Main.MetroTile7.PerformClick()
+                           Main.ChooseAttachmentArchive.PerformClick()
                            Assert.Equal(If(Answer = "OK", Chosen & "\", Chosen), Main.AttachmentArchive.Text)
                        Next
                    End Sub)
@@ -66,7 +66,7 @@ Public Class InitialSettingsTests
                        Main.Settings.SelectedTab = Main.Tab_settings
                        Dim Shown As Boolean = False
                        WhenOpen(Of MetroTaskWindow)(Sub(Window) Shown = Window.Controls.OfType(Of ServiceRestart).Any(), Close:=False)
-                       Main.MetroTile1.PerformClick()
+                       Main.SettingsSaveRestart.PerformClick()
                        Assert.True(Shown)
                        Assert.True(Running.WaitForExit(5000))
                        Assert.Empty(Application.OpenForms.OfType(Of MetroTaskWindow))

@@ -96,7 +96,7 @@ Public Class MainWindowTests
     Public Sub LocalhostLabelsFollowTheWebPort()
         OnUiThread(Sub()
                        Dim Main As Form1 = Open(Sub() SetReg("HKLM\SOFTWARE\Selravio\WebServer\Port", 8123))
-                       Dim Labels = {Main.HtmlLabel1, Main.HtmlLabel2, Main.HtmlLabel3, Main.HtmlLabel4, Main.HtmlLabel5, Main.HtmlLabel6}
+                       Dim Labels = {Main.InitialWebLink, Main.SettingsWebLink, Main.ConfigWebLink, Main.ServerWebLink, Main.ConnectorsWebLink, Main.LicenseWebLink}
                        Assert.All(Labels, Sub(Label) Assert.Equal("http://localhost:8123", Label.Text))
                        Main.WebPort.Text = "9000"
                        Assert.All(Labels, Sub(Label) Assert.Equal("http://localhost:9000", Label.Text))
