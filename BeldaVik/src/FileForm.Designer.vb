@@ -28,7 +28,7 @@ Partial Class FileForm
         Me.FileText = New MetroFramework.Controls.MetroTextBox()
         Me.SaveFile = New MetroFramework.Controls.MetroTile()
         Me.NewFile = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile1 = New MetroFramework.Controls.MetroTile()
+        Me.CloseTile = New MetroFramework.Controls.MetroTile()
         Me.SuspendLayout()
         '
         'ListBox1
@@ -83,24 +83,24 @@ Partial Class FileForm
         Me.NewFile.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
         Me.NewFile.UseSelectable = True
         '
-        'MetroTile1
+        'CloseTile
         '
-        Me.MetroTile1.ActiveControl = Nothing
-        Me.MetroTile1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile1.Location = New System.Drawing.Point(555, 457)
-        Me.MetroTile1.Name = "MetroTile1"
-        Me.MetroTile1.Size = New System.Drawing.Size(122, 57)
-        Me.MetroTile1.TabIndex = 4
-        Me.MetroTile1.Text = "Close"
-        Me.MetroTile1.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile1.UseSelectable = True
+        Me.CloseTile.ActiveControl = Nothing
+        Me.CloseTile.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CloseTile.Location = New System.Drawing.Point(555, 457)
+        Me.CloseTile.Name = "CloseTile"
+        Me.CloseTile.Size = New System.Drawing.Size(122, 57)
+        Me.CloseTile.TabIndex = 4
+        Me.CloseTile.Text = "Close"
+        Me.CloseTile.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.CloseTile.UseSelectable = True
         '
         'FileForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(700, 556)
-        Me.Controls.Add(Me.MetroTile1)
+        Me.Controls.Add(Me.CloseTile)
         Me.Controls.Add(Me.NewFile)
         Me.Controls.Add(Me.SaveFile)
         Me.Controls.Add(Me.FileText)
@@ -119,5 +119,5 @@ Partial Class FileForm
     Friend WithEvents FileText As MetroFramework.Controls.MetroTextBox
     Friend WithEvents SaveFile As MetroFramework.Controls.MetroTile
     Friend WithEvents NewFile As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile1 As MetroFramework.Controls.MetroTile
+    Friend WithEvents CloseTile As MetroFramework.Controls.MetroTile
 End Class

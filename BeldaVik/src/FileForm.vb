@@ -105,7 +105,7 @@ Public Class FileForm
         Err.Clear()
     End Sub
 
-    Private Sub MetroTile1_Click(sender As Object, e As EventArgs) Handles MetroTile1.Click
+    Private Sub CloseTile_Click(sender As Object, e As EventArgs) Handles CloseTile.Click
         Me.Close()
     End Sub
 

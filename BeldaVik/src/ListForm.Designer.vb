@@ -25,7 +25,7 @@ Partial Class ListForm
         Me.components = New System.ComponentModel.Container()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.ListBox1 = New System.Windows.Forms.ListBox()
-        Me.MetroTile1 = New MetroFramework.Controls.MetroTile()
+        Me.SaveAndClose = New MetroFramework.Controls.MetroTile()
         Me.databox = New MetroFramework.Controls.MetroTextBox()
         Me.MetroLabel1 = New MetroFramework.Controls.MetroLabel()
         Me.removefrom = New MetroFramework.Controls.MetroTile()
@@ -47,17 +47,17 @@ Partial Class ListForm
         Me.ListBox1.Sorted = True
         Me.ListBox1.TabIndex = 0
         '
-        'MetroTile1
+        'SaveAndClose
         '
-        Me.MetroTile1.ActiveControl = Nothing
-        Me.MetroTile1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile1.Location = New System.Drawing.Point(555, 457)
-        Me.MetroTile1.Name = "MetroTile1"
-        Me.MetroTile1.Size = New System.Drawing.Size(122, 57)
-        Me.MetroTile1.TabIndex = 4
-        Me.MetroTile1.Text = "Save && Close"
-        Me.MetroTile1.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile1.UseSelectable = True
+        Me.SaveAndClose.ActiveControl = Nothing
+        Me.SaveAndClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.SaveAndClose.Location = New System.Drawing.Point(555, 457)
+        Me.SaveAndClose.Name = "SaveAndClose"
+        Me.SaveAndClose.Size = New System.Drawing.Size(122, 57)
+        Me.SaveAndClose.TabIndex = 4
+        Me.SaveAndClose.Text = "Save && Close"
+        Me.SaveAndClose.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.SaveAndClose.UseSelectable = True
         '
         'databox
         '
@@ -117,7 +117,7 @@ Partial Class ListForm
         Me.Controls.Add(Me.removefrom)
         Me.Controls.Add(Me.MetroLabel1)
         Me.Controls.Add(Me.databox)
-        Me.Controls.Add(Me.MetroTile1)
+        Me.Controls.Add(Me.SaveAndClose)
         Me.Controls.Add(Me.ListBox1)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -130,7 +130,7 @@ Partial Class ListForm
     End Sub
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
-    Friend WithEvents MetroTile1 As MetroFramework.Controls.MetroTile
+    Friend WithEvents SaveAndClose As MetroFramework.Controls.MetroTile
     Friend WithEvents databox As MetroFramework.Controls.MetroTextBox
     Friend WithEvents MetroLabel1 As MetroFramework.Controls.MetroLabel
     Friend WithEvents removefrom As MetroFramework.Controls.MetroTile

@@ -357,7 +357,7 @@ Public Class ListForm
     ''' current list items, joined by CRLF, lowercased and trimmed, to the config file. When the
     ''' path is blank nothing is written but the form still closes unless DoSaveWithoutClose is set.
     ''' </summary>
-    Private Sub MetroTile1_Click(sender As Object, e As EventArgs) Handles MetroTile1.Click
+    Private Sub SaveAndClose_Click(sender As Object, e As EventArgs) Handles SaveAndClose.Click
         On Error Resume Next
         Dim tmpArray() As String = {}
         Dim tmpValue As String = ""
@@ -477,7 +477,7 @@ Public Class ListForm
             ' Saves without closing whether or not anything was removed, so each click rewrites
             ' the file.
             DoSaveWithoutClose = True
-            MetroTile1_Click(sender, e)
+            SaveAndClose_Click(sender, e)
             DoSaveWithoutClose = False
             ' Re-enabled here regardless of the input text; TextChanged changes the buttons again
             ' only when the text next changes.
@@ -558,7 +558,7 @@ Public Class ListForm
                 End If
             End If
             DoSaveWithoutClose = True
-            MetroTile1_Click(sender, e)
+            SaveAndClose_Click(sender, e)
             DoSaveWithoutClose = False
             add2list.Enabled = True
         End If

@@ -25,7 +25,7 @@ Partial Class PortForm
         Me.components = New System.ComponentModel.Container()
         Me.PortList = New MetroFramework.Controls.MetroComboBox()
         Me.AddPort = New MetroFramework.Controls.MetroTile()
-        Me.MetroTile2 = New MetroFramework.Controls.MetroTile()
+        Me.RemovePort = New MetroFramework.Controls.MetroTile()
         Me.MetroLabel1 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel2 = New MetroFramework.Controls.MetroLabel()
         Me.MetroLabel3 = New MetroFramework.Controls.MetroLabel()
@@ -66,17 +66,17 @@ Partial Class PortForm
         Me.AddPort.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
         Me.AddPort.UseSelectable = True
         '
-        'MetroTile2
+        'RemovePort
         '
-        Me.MetroTile2.ActiveControl = Nothing
-        Me.MetroTile2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile2.Location = New System.Drawing.Point(286, 81)
-        Me.MetroTile2.Name = "MetroTile2"
-        Me.MetroTile2.Size = New System.Drawing.Size(157, 29)
-        Me.MetroTile2.TabIndex = 1
-        Me.MetroTile2.Text = "Remove Port"
-        Me.MetroTile2.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile2.UseSelectable = True
+        Me.RemovePort.ActiveControl = Nothing
+        Me.RemovePort.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.RemovePort.Location = New System.Drawing.Point(286, 81)
+        Me.RemovePort.Name = "RemovePort"
+        Me.RemovePort.Size = New System.Drawing.Size(157, 29)
+        Me.RemovePort.TabIndex = 1
+        Me.RemovePort.Text = "Remove Port"
+        Me.RemovePort.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.RemovePort.UseSelectable = True
         '
         'MetroLabel1
         '
@@ -275,7 +275,7 @@ Partial Class PortForm
         Me.Controls.Add(Me.MetroLabel3)
         Me.Controls.Add(Me.MetroLabel2)
         Me.Controls.Add(Me.MetroLabel1)
-        Me.Controls.Add(Me.MetroTile2)
+        Me.Controls.Add(Me.RemovePort)
         Me.Controls.Add(Me.AddPort)
         Me.Controls.Add(Me.PortList)
         Me.MaximizeBox = False
@@ -289,7 +289,7 @@ Partial Class PortForm
     End Sub
     Friend WithEvents PortList As MetroFramework.Controls.MetroComboBox
     Friend WithEvents AddPort As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroTile2 As MetroFramework.Controls.MetroTile
+    Friend WithEvents RemovePort As MetroFramework.Controls.MetroTile
     Friend WithEvents MetroLabel1 As MetroFramework.Controls.MetroLabel
     Friend WithEvents MetroLabel2 As MetroFramework.Controls.MetroLabel
     Friend WithEvents MetroLabel3 As MetroFramework.Controls.MetroLabel

@@ -12,7 +12,7 @@ Public Class PortForm
     ''' </summary>
     Private _didposition As Boolean = False
     ''' <summary>
-    ''' Aligns the controls at run time. Inputs take MetroTile2's left edge and width, and labels
+    ''' Aligns the controls at run time. Inputs take RemovePort's left edge and width, and labels
     ''' take PortList's left edge. Labels are stacked top-down, and each input is vertically centred
     ''' on its label.
     ''' </summary>
@@ -20,30 +20,30 @@ Public Class PortForm
         On Error Resume Next
         If _didposition Then Exit Sub
         _didposition = True
-        AddPort.Size = MetroTile2.Size
-        AddPort.Left = MetroTile2.Left
-        AddPort.Width = MetroTile2.Width
+        AddPort.Size = RemovePort.Size
+        AddPort.Left = RemovePort.Left
+        AddPort.Width = RemovePort.Width
         ' The Add/Change tile becomes the same width as Remove Port but twice as tall.
-        AddPort.Height = MetroTile2.Height * 2
+        AddPort.Height = RemovePort.Height * 2
 
-        SSLListen.Left = MetroTile2.Left
-        SSLForward.Left = MetroTile2.Left
-        SSLPlain.Left = MetroTile2.Left
-        SSLName.Left = MetroTile2.Left
-        sslcert.Left = MetroTile2.Left
-        EnablePort.Left = MetroTile2.Left
-        ssllocal.Left = MetroTile2.Left
-        sslchoose.Left = MetroTile2.Left
+        SSLListen.Left = RemovePort.Left
+        SSLForward.Left = RemovePort.Left
+        SSLPlain.Left = RemovePort.Left
+        SSLName.Left = RemovePort.Left
+        sslcert.Left = RemovePort.Left
+        EnablePort.Left = RemovePort.Left
+        ssllocal.Left = RemovePort.Left
+        sslchoose.Left = RemovePort.Left
 
 
-        SSLListen.Width = MetroTile2.Width
-        SSLForward.Width = MetroTile2.Width
-        SSLPlain.Width = MetroTile2.Width
-        SSLName.Width = MetroTile2.Width
+        SSLListen.Width = RemovePort.Width
+        SSLForward.Width = RemovePort.Width
+        SSLPlain.Width = RemovePort.Width
+        SSLName.Width = RemovePort.Width
 
-        sslcert.Width = MetroTile2.Width
+        sslcert.Width = RemovePort.Width
 
-        sslchoose.Width = MetroTile2.Width
+        sslchoose.Width = RemovePort.Width
 
         MetroLabel1.Left = PortList.Left
         MetroLabel2.Left = PortList.Left
@@ -176,8 +176,7 @@ Public Class PortForm
         PortList.Enabled = False
         If PortList.SelectedIndex > -1 Then
             SSLName.Text = PortList.Items(PortList.SelectedIndex)
-            If SSLName.Text = "" Then
-            Else
+            If SSLName.Text <> "" Then
                 _lastSelected = SSLName.Text
                 ' An empty or blank forward host is shown as localhost, which matches the default
                 ' Add/Change writes.
@@ -240,7 +239,6 @@ Public Class PortForm
         PortList.Enabled = True
         Err.Clear()
     End Sub
-    Private _RelayHostLock As Boolean = False
     ''' <summary>
     ''' The picker opens only when an entry name is present. An empty result keeps the certificate
     ''' already shown.
@@ -248,16 +246,12 @@ Public Class PortForm
     Private Sub sslchoose_Click(sender As Object, e As EventArgs) Handles sslchoose.Click
         On Error Resume Next
         If Trim(SSLName.Text) = "" Then Exit Sub
-        Dim x As String
-        x = GetCertificateHash_UI
-        _RelayHostLock = True
+        Dim CertHash As String = GetCertificateHash_UI
         sslchoose.Enabled = False
-        If Trim(x) = "" Then
-        Else
-            sslcert.Text = x
+        If Trim(CertHash) <> "" Then
+            sslcert.Text = CertHash
         End If
         sslchoose.Enabled = True
-        _RelayHostLock = False
         Err.Clear()
     End Sub
     ''' <summary>
@@ -318,8 +312,7 @@ Public Class PortForm
         On Error Resume Next
         If AddPort.Enabled Then
             AddPort.Enabled = False
-            If Trim(SSLName.Text) = "" Then
-            Else
+            If Trim(SSLName.Text) <> "" Then
                 _lastSelected = SSLName.Text
                 ' A blank host or a lone "." is saved as localhost.
                 If Trim(SSLForward.Text) = "" Or Trim(SSLForward.Text) = "." Then
@@ -355,10 +348,10 @@ Public Class PortForm
     ''' Deletes the selected entry's subkey tree from three registry locations, then rebuilds the
     ''' list.
     ''' </summary>
-    Private Sub MetroTile2_Click(sender As Object, e As EventArgs) Handles MetroTile2.Click
+    Private Sub RemovePort_Click(sender As Object, e As EventArgs) Handles RemovePort.Click
         On Error Resume Next
-        If MetroTile2.Enabled = False Then Exit Sub
-        MetroTile2.Enabled = False
+        If RemovePort.Enabled = False Then Exit Sub
+        RemovePort.Enabled = False
         If PortList.SelectedIndex > -1 Then
             ' If a location is missing, the failed delete is skipped and the next location is
             ' still tried.
@@ -372,7 +365,7 @@ Public Class PortForm
         End If
         ' Restarting the timer selects the first remaining entry after 50 ms.
         Timer1.Enabled = True
-        MetroTile2.Enabled = True
+        RemovePort.Enabled = True
         Err.Clear()
     End Sub
 

@@ -12,7 +12,7 @@ Module SetupGUI
     ''' first read of each property runs its full lookup.
     ''' </summary>
     Dim _configFolder As String
-    Dim _POO3configFolder As String
+    Dim _POP3configFolder As String
     Dim _ExchangeConfigFolder As String
     Dim _hostconfigFolder As String
     Dim _installdir As String
@@ -225,61 +225,61 @@ Module SetupGUI
     Public ReadOnly Property POP3ConfigFolder() As String
         Get
             On Error Resume Next
-            If _POO3configFolder = "" Then
-                _POO3configFolder = RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", True, False)
+            If _POP3configFolder = "" Then
+                _POP3configFolder = RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", True, False)
             End If
-            If _POO3configFolder = "" Then
-                _POO3configFolder = RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", False, False)
+            If _POP3configFolder = "" Then
+                _POP3configFolder = RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", False, False)
             End If
             ' The install path used here comes from the same InstallDir cache as the other
             ' folders, so all the derived folders sit under one root.
-            If _POO3configFolder = "" Then
-                If _POO3configFolder = "" Then
-                    _POO3configFolder = InstallDir
+            If _POP3configFolder = "" Then
+                If _POP3configFolder = "" Then
+                    _POP3configFolder = InstallDir
                 End If
-                If _POO3configFolder = "" Then
-                    _POO3configFolder = GetInstallPath()
+                If _POP3configFolder = "" Then
+                    _POP3configFolder = GetInstallPath()
                 End If
-                If _POO3configFolder <> "" Then
-                    If Not System.IO.Directory.Exists(_POO3configFolder) Then
-                        System.IO.Directory.CreateDirectory(_POO3configFolder)
+                If _POP3configFolder <> "" Then
+                    If Not System.IO.Directory.Exists(_POP3configFolder) Then
+                        System.IO.Directory.CreateDirectory(_POP3configFolder)
                     End If
-                    If Not System.IO.Directory.Exists(_POO3configFolder) Then
-                        _POO3configFolder = ""
+                    If Not System.IO.Directory.Exists(_POP3configFolder) Then
+                        _POP3configFolder = ""
                     End If
-                    If _POO3configFolder <> "" Then
-                        If Right(_POO3configFolder, 1) <> "\" Then
-                            _POO3configFolder &= "\"
+                    If _POP3configFolder <> "" Then
+                        If Right(_POP3configFolder, 1) <> "\" Then
+                            _POP3configFolder &= "\"
                         End If
                         ' Example: "C:\App\" becomes "C:\App\POPConfig\".
-                        _POO3configFolder &= "POPConfig\"
-                        If Not System.IO.Directory.Exists(_POO3configFolder) Then
-                            System.IO.Directory.CreateDirectory(_POO3configFolder)
+                        _POP3configFolder &= "POPConfig\"
+                        If Not System.IO.Directory.Exists(_POP3configFolder) Then
+                            System.IO.Directory.CreateDirectory(_POP3configFolder)
                         End If
-                        If Not System.IO.Directory.Exists(_POO3configFolder) Then
-                            _POO3configFolder = ""
+                        If Not System.IO.Directory.Exists(_POP3configFolder) Then
+                            _POP3configFolder = ""
                         End If
-                        If _POO3configFolder <> "" Then
-                            If Right(_POO3configFolder, 1) <> "\" Then
-                                _POO3configFolder &= "\"
+                        If _POP3configFolder <> "" Then
+                            If Right(_POP3configFolder, 1) <> "\" Then
+                                _POP3configFolder &= "\"
                             End If
                             ' Written to the same key it was read from, so the next lookup finds
                             ' it on the first registry read.
-                            RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", True, False) = _POO3configFolder
+                            RegistryRW_STR("HKLM\Software\Selravio\POP3\POP3ConfigFolder", True, False) = _POP3configFolder
                         End If
                     End If
                 End If
             End If
             ' Ensures the folder exists even when the path came from the registry.
-            If Not System.IO.Directory.Exists(_POO3configFolder) Then
-                System.IO.Directory.CreateDirectory(_POO3configFolder)
+            If Not System.IO.Directory.Exists(_POP3configFolder) Then
+                System.IO.Directory.CreateDirectory(_POP3configFolder)
             End If
-            If _POO3configFolder <> "" Then
-                If Right(_POO3configFolder, 1) <> "\" Then
-                    _POO3configFolder &= "\"
+            If _POP3configFolder <> "" Then
+                If Right(_POP3configFolder, 1) <> "\" Then
+                    _POP3configFolder &= "\"
                 End If
             End If
-            Return _POO3configFolder
+            Return _POP3configFolder
         End Get
     End Property
 

@@ -27,11 +27,11 @@ Partial Class iniform
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.add2list = New MetroFramework.Controls.MetroTile()
         Me.removefrom = New MetroFramework.Controls.MetroTile()
-        Me.MetroLabel1 = New MetroFramework.Controls.MetroLabel()
+        Me.ItemNameLabel = New MetroFramework.Controls.MetroLabel()
         Me.ItemName = New MetroFramework.Controls.MetroTextBox()
-        Me.MetroTile1 = New MetroFramework.Controls.MetroTile()
+        Me.CloseTile = New MetroFramework.Controls.MetroTile()
         Me.ItemValue = New MetroFramework.Controls.MetroTextBox()
-        Me.MetroLabel2 = New MetroFramework.Controls.MetroLabel()
+        Me.ItemValueLabel = New MetroFramework.Controls.MetroLabel()
         Me.EditServer = New MetroFramework.Controls.MetroTile()
         Me.SuspendLayout()
         '
@@ -78,15 +78,15 @@ Partial Class iniform
         Me.removefrom.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
         Me.removefrom.UseSelectable = True
         '
-        'MetroLabel1
+        'ItemNameLabel
         '
-        Me.MetroLabel1.AutoSize = True
-        Me.MetroLabel1.FontWeight = MetroFramework.MetroLabelWeight.Bold
-        Me.MetroLabel1.Location = New System.Drawing.Point(329, 82)
-        Me.MetroLabel1.Name = "MetroLabel1"
-        Me.MetroLabel1.Size = New System.Drawing.Size(264, 19)
-        Me.MetroLabel1.TabIndex = 8
-        Me.MetroLabel1.Text = "Item to be added, edited or removed:"
+        Me.ItemNameLabel.AutoSize = True
+        Me.ItemNameLabel.FontWeight = MetroFramework.MetroLabelWeight.Bold
+        Me.ItemNameLabel.Location = New System.Drawing.Point(329, 82)
+        Me.ItemNameLabel.Name = "ItemNameLabel"
+        Me.ItemNameLabel.Size = New System.Drawing.Size(264, 19)
+        Me.ItemNameLabel.TabIndex = 8
+        Me.ItemNameLabel.Text = "Item to be added, edited or removed:"
         '
         'ItemName
         '
@@ -104,17 +104,17 @@ Partial Class iniform
         Me.ItemName.TabIndex = 2
         Me.ItemName.UseSelectable = True
         '
-        'MetroTile1
+        'CloseTile
         '
-        Me.MetroTile1.ActiveControl = Nothing
-        Me.MetroTile1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.MetroTile1.Location = New System.Drawing.Point(555, 457)
-        Me.MetroTile1.Name = "MetroTile1"
-        Me.MetroTile1.Size = New System.Drawing.Size(122, 57)
-        Me.MetroTile1.TabIndex = 7
-        Me.MetroTile1.Text = "Close"
-        Me.MetroTile1.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
-        Me.MetroTile1.UseSelectable = True
+        Me.CloseTile.ActiveControl = Nothing
+        Me.CloseTile.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CloseTile.Location = New System.Drawing.Point(555, 457)
+        Me.CloseTile.Name = "CloseTile"
+        Me.CloseTile.Size = New System.Drawing.Size(122, 57)
+        Me.CloseTile.TabIndex = 7
+        Me.CloseTile.Text = "Close"
+        Me.CloseTile.TileTextFontWeight = MetroFramework.MetroTileTextWeight.Bold
+        Me.CloseTile.UseSelectable = True
         '
         'ItemValue
         '
@@ -132,15 +132,15 @@ Partial Class iniform
         Me.ItemValue.TabIndex = 3
         Me.ItemValue.UseSelectable = True
         '
-        'MetroLabel2
+        'ItemValueLabel
         '
-        Me.MetroLabel2.AutoSize = True
-        Me.MetroLabel2.FontWeight = MetroFramework.MetroLabelWeight.Bold
-        Me.MetroLabel2.Location = New System.Drawing.Point(329, 149)
-        Me.MetroLabel2.Name = "MetroLabel2"
-        Me.MetroLabel2.Size = New System.Drawing.Size(202, 19)
-        Me.MetroLabel2.TabIndex = 12
-        Me.MetroLabel2.Text = "Value to be added or edited:"
+        Me.ItemValueLabel.AutoSize = True
+        Me.ItemValueLabel.FontWeight = MetroFramework.MetroLabelWeight.Bold
+        Me.ItemValueLabel.Location = New System.Drawing.Point(329, 149)
+        Me.ItemValueLabel.Name = "ItemValueLabel"
+        Me.ItemValueLabel.Size = New System.Drawing.Size(202, 19)
+        Me.ItemValueLabel.TabIndex = 12
+        Me.ItemValueLabel.Text = "Value to be added or edited:"
         '
         'EditServer
         '
@@ -161,13 +161,13 @@ Partial Class iniform
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(700, 556)
         Me.Controls.Add(Me.EditServer)
-        Me.Controls.Add(Me.MetroLabel2)
+        Me.Controls.Add(Me.ItemValueLabel)
         Me.Controls.Add(Me.ItemValue)
         Me.Controls.Add(Me.add2list)
         Me.Controls.Add(Me.removefrom)
-        Me.Controls.Add(Me.MetroLabel1)
+        Me.Controls.Add(Me.ItemNameLabel)
         Me.Controls.Add(Me.ItemName)
-        Me.Controls.Add(Me.MetroTile1)
+        Me.Controls.Add(Me.CloseTile)
         Me.Controls.Add(Me.ListBox1)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -182,11 +182,11 @@ Partial Class iniform
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents add2list As MetroFramework.Controls.MetroTile
     Friend WithEvents removefrom As MetroFramework.Controls.MetroTile
-    Friend WithEvents MetroLabel1 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ItemNameLabel As MetroFramework.Controls.MetroLabel
     Friend WithEvents ItemName As MetroFramework.Controls.MetroTextBox
-    Friend WithEvents MetroTile1 As MetroFramework.Controls.MetroTile
+    Friend WithEvents CloseTile As MetroFramework.Controls.MetroTile
     Friend WithEvents ItemValue As MetroFramework.Controls.MetroTextBox
-    Friend WithEvents MetroLabel2 As MetroFramework.Controls.MetroLabel
+    Friend WithEvents ItemValueLabel As MetroFramework.Controls.MetroLabel
     Friend WithEvents EditServer As MetroFramework.Controls.MetroTile
 
 End Class

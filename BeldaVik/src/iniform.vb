@@ -13,7 +13,7 @@ Public Class iniform
     Const ServerLabel As String = "Server to be added, edited or removed:"
     Const FirstLabelDomain As String = "Domain to be added, edited or removed:"
     Const ServerLabelUser As String = "User to be added, edited or removed:"
-    Const ServerLabeLibID As String = "eMail to be added, edited or removed:"
+    Const ServerLabelLibID As String = "eMail to be added, edited or removed:"
     Const ServerLibID As String = "Libray ID:"
     Const MapStr1 As String = "Source Domain or eMail:"
     Const MapStr2 As String = "Mapped to Domain or eMail:"
@@ -110,20 +110,20 @@ Public Class iniform
         Get
             Select Case _FormAction
                 Case ActionType.ServerByDomain
-                    Me.MetroLabel2.Text = ServerLabel
-                    Me.MetroLabel1.Text = FirstLabelDomain
+                    Me.ItemValueLabel.Text = ServerLabel
+                    Me.ItemNameLabel.Text = FirstLabelDomain
                     Me.EditServer.Visible = True
                 Case ActionType.ServerByUser
-                    Me.MetroLabel2.Text = ServerLabel
-                    Me.MetroLabel1.Text = ServerLabelUser
+                    Me.ItemValueLabel.Text = ServerLabel
+                    Me.ItemNameLabel.Text = ServerLabelUser
                     Me.EditServer.Visible = True
                 Case ActionType.LibraryIDs
-                    Me.MetroLabel1.Text = ServerLabeLibID
-                    Me.MetroLabel2.Text = ServerLibID
+                    Me.ItemNameLabel.Text = ServerLabelLibID
+                    Me.ItemValueLabel.Text = ServerLibID
                     Me.EditServer.Visible = False
                 Case ActionType.UserMapping
-                    Me.MetroLabel1.Text = MapStr1
-                    Me.MetroLabel2.Text = MapStr2
+                    Me.ItemNameLabel.Text = MapStr1
+                    Me.ItemValueLabel.Text = MapStr2
                     Me.EditServer.Visible = False
             End Select
             Return _FormAction
@@ -140,20 +140,20 @@ Public Class iniform
             Me._FormAction = value
             Select Case value
                 Case ActionType.ServerByDomain
-                    Me.MetroLabel2.Text = ServerLabel
-                    Me.MetroLabel1.Text = FirstLabelDomain
+                    Me.ItemValueLabel.Text = ServerLabel
+                    Me.ItemNameLabel.Text = FirstLabelDomain
                     Me.EditServer.Visible = True
                 Case ActionType.ServerByUser
-                    Me.MetroLabel2.Text = ServerLabel
-                    Me.MetroLabel1.Text = ServerLabelUser
+                    Me.ItemValueLabel.Text = ServerLabel
+                    Me.ItemNameLabel.Text = ServerLabelUser
                     Me.EditServer.Visible = True
                 Case ActionType.LibraryIDs
-                    Me.MetroLabel1.Text = ServerLabeLibID
-                    Me.MetroLabel2.Text = ServerLibID
+                    Me.ItemNameLabel.Text = ServerLabelLibID
+                    Me.ItemValueLabel.Text = ServerLibID
                     Me.EditServer.Visible = False
                 Case ActionType.UserMapping
-                    Me.MetroLabel1.Text = MapStr1
-                    Me.MetroLabel2.Text = MapStr2
+                    Me.ItemNameLabel.Text = MapStr1
+                    Me.ItemValueLabel.Text = MapStr2
                     Me.EditServer.Visible = False
             End Select
             configfile = Me.ConfigFile
@@ -391,7 +391,7 @@ Public Class iniform
     Private Sub add2list_Click(sender As Object, e As EventArgs) Handles add2list.Click
         ' Ergebnis ermitteln
         On Error Resume Next
-        Dim oldelection As String = LCase(Trim(Me.ListBox1.Text))
+        Dim oldSelection As String = LCase(Trim(Me.ListBox1.Text))
         Dim value As String = ""
         Me.ItemValue.Text = Trim(Me.ItemValue.Text)
         Me.ItemName.Text = Trim(Me.ItemName.Text)
@@ -441,8 +441,8 @@ Public Class iniform
 
             ' The old list text is used because the list is rebound during reload, which can
             ' change the selected item.
-            If Trim(oldelection) <> "" Then
-                Me.selectItem(oldelection)
+            If Trim(oldSelection) <> "" Then
+                Me.selectItem(oldSelection)
             End If
         End If
 
@@ -475,7 +475,7 @@ Public Class iniform
 
     End Sub
 
-    Private Sub MetroTile1_Click(sender As Object, e As EventArgs) Handles MetroTile1.Click
+    Private Sub CloseTile_Click(sender As Object, e As EventArgs) Handles CloseTile.Click
         'Ergebnis ermitteln
         Err.Clear()
         Me.Close()

@@ -158,7 +158,7 @@ Public Class TabDialogTests
                                                  WhenOpen(Of Form)(Sub(Picker) Picker.CancelButton.PerformClick(), Close:=False)
                                                  Ports.sslchoose.PerformClick()
                                                  Assert.Equal("ABC123", Ports.sslcert.Text)
-                                                 Ports.MetroTile2.PerformClick()
+                                                 Ports.RemovePort.PerformClick()
                                                  Assert.Equal({"imap"}, Ports.PortList.Items.Cast(Of String))
                                                  Assert.Equal({"imap"}, Registry.LocalMachine.OpenSubKey("Software\Selravio\SSLProxy").GetSubKeyNames())
                                              End Sub)
