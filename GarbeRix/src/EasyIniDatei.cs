@@ -8,42 +8,28 @@ namespace GarbeRix
     using Microsoft.VisualBasic;
     using Microsoft.VisualBasic.CompilerServices;
     using System;
-    using System.Diagnostics;
     using System.Runtime.InteropServices;
 
     [ComVisible(true), Serializable]
     public class EasyIniDatei
     {
-        [DebuggerNonUserCode]
-        public EasyIniDatei()
-        {
-        }
-
         /// <summary>
         /// Returns the cached value for sSection and sKey, with sKey taken as an empty string when
         /// the caller omits it; any exception during the lookup gives an empty string instead.
         /// </summary>
         public static string get_MemProperty(string sSection, [Optional, DefaultParameterValue("")] string sKey)
         {
-            INIDatei ini;
             string memoryCachedResource = "";
             try
             {
-                ini = new INIDatei();
-                if (ini != null)
-                {
-                    memoryCachedResource = ini.GetFromMemCache(sSection, sKey, "");
-                    ini = null;
-                }
+                memoryCachedResource = new INIDatei().GetFromMemCache(sSection, sKey, "");
             }
-            catch (Exception exception1)
+            catch (Exception exception)
             {
                 // The exception is recorded in the Visual Basic error state and then cleared from
                 // both Err and ProjectData, so after a failed read no error remains visible to
                 // callers.
-                ProjectData.SetProjectError(exception1);
-                Exception exception = exception1;
-                string message = exception.Message;
+                ProjectData.SetProjectError(exception);
                 memoryCachedResource = "";
                 Information.Err().Clear();
                 ProjectData.ClearProjectError();
@@ -59,18 +45,11 @@ namespace GarbeRix
         {
             try
             {
-                INIDatei ini = new INIDatei();
-                if (ini != null)
-                {
-                    ini.Add2Memcache(sSection, sKey, value, "");
-                    ini = null;
-                }
+                new INIDatei().Add2Memcache(sSection, sKey, value, "");
             }
-            catch (Exception exception1)
+            catch (Exception exception)
             {
-                ProjectData.SetProjectError(exception1);
-                Exception exception = exception1;
-                string message = exception.Message;
+                ProjectData.SetProjectError(exception);
                 ProjectData.ClearProjectError();
             }
         }

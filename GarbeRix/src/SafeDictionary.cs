@@ -7,7 +7,6 @@ namespace GarbeRix
 {
     using System;
     using System.Collections.Generic;
-    using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
 
     [ComVisible(true), Serializable]
@@ -18,7 +17,7 @@ namespace GarbeRix
 
         public SafeDictionary()
         {
-            this._Padlock = RuntimeHelpers.GetObjectValue(new object());
+            this._Padlock = new object();
             this._Dictionary = new Dictionary<TKey, TValue>();
         }
 
