@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' J7: the Server tab's mapping editors and their INI files; J8: the server form they open.
+''' The Server tab's mapping editors and their INI files; the server form they open.
 ''' </summary>
 Public Class IniFormTests
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports MetroFramework.Forms
 
 ''' <summary>
-''' J4: the Initial Settings tab of the first start; J5: the Save &amp; Restart window.
+''' The Initial Settings tab of the first start; the Save &amp; Restart window.
 ''' </summary>
 Public Class InitialSettingsTests
 

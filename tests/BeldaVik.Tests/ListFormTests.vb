@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' J6: the Archive tab's list editors and the .txt files they keep in the mail configuration
+''' The Archive tab's list editors and the .txt files they keep in the mail configuration
 ''' folder.
 ''' </summary>
 Public Class ListFormTests

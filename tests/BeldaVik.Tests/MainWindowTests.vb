@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J2 start, J3 Settings tab and J13 localhost labels, through Form1 as the program opens it.
+''' Start, the Settings tab and the localhost labels, through Form1 as the program opens it.
 ''' </summary>
 Public Class MainWindowTests
 

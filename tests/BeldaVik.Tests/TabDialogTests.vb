@@ -3,7 +3,7 @@ Imports System.Security.Cryptography.X509Certificates
 Imports Microsoft.Win32
 
 ''' <summary>
-''' J9 Connectors tab, J10 SSL tab, J11 other ports and J12 Licensing tab.
+''' The Connectors tab, the SSL tab, other ports and the Licensing tab.
 ''' </summary>
 Public Class TabDialogTests
 
