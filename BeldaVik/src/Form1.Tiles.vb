@@ -115,7 +115,6 @@ Partial Public Class Form1
     End Sub
     Dim _ListForm As ListForm = Nothing
     Dim _IniForm As iniform = Nothing
-    Dim _PortForm As PortForm = Nothing
     ''' <summary>
     ''' Each editor button follows one pattern. It drops TopMost so the editor can sit above this
     ''' form, disposes any earlier editor and opens a new one modally. It restores TopMost after the

@@ -90,8 +90,6 @@ Partial Public Class Form1
     ''' These form references start as Nothing, so code that uses one has to create the form or test
     ''' for Nothing first.
     ''' </summary>
-    Dim Listform As ListForm
-    Dim IniForm As iniform
     Dim Portform As PortForm
     Dim File_Form As FileForm
 
