@@ -28,7 +28,7 @@ Partial Class InputB
         '
         'InputBox
         '
-        Me.InputBox.Anchor = DirectCast(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.InputBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.InputBox.FontSize = MetroFramework.MetroTextBoxSize.Medium
         Me.InputBox.FontWeight = MetroFramework.MetroTextBoxWeight.Bold
@@ -46,7 +46,7 @@ Partial Class InputB
         'OKButt
         '
         Me.OKButt.ActiveControl = Nothing
-        Me.OKButt.Anchor = DirectCast((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.OKButt.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.OKButt.Location = New System.Drawing.Point(381, 105)
         Me.OKButt.Name = "OKButt"
         Me.OKButt.Size = New System.Drawing.Size(198, 68)

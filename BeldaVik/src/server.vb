@@ -274,7 +274,7 @@ Public Class server
             value = ""
         End If
 
-        If CType(value, String) = "" Then
+        If value = "" Then
             ' This assignment raises TextChanged again, which returns at the lock check.
             port.Text = "25"
             value = "25"
